@@ -1,0 +1,298 @@
+#Region "Classe UIUtility"
+Public Class UIUtility
+
+
+    ''' <summary>
+    ''' Recurses through the whole control tree, translating each container before its children. A
+    ''' control with children is translated just like a leaf; the branch only decides whether to
+    ''' recurse.
+    ''' </summary>
+    Public Sub CaricaLingueUI(ByRef c As Control, ByVal cult As System.Resources.ResourceManager)
+
+        If c.Controls.Count > 0 Then
+            CaricaLinguaControllo(c, cult)
+            For Each _c As Control In c.Controls
+                CaricaLingueUI(_c, cult)
+            Next
+        Else
+            CaricaLinguaControllo(c, cult)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The resource key is the control's Name. Only the five listed types are touched. A key
+    ''' missing from the resources makes GetString return Nothing, which leaves the caption empty.
+    ''' </summary>
+    Private Sub CaricaLinguaControllo(ByRef c As Control, ByVal cult As System.Resources.ResourceManager)
+        If TypeOf (c) Is Label Then
+            CType(c, Label).Text = cult.GetString(CType(c, Label).Name)
+        ElseIf TypeOf (c) Is GroupBox Then
+            CType(c, GroupBox).Text = cult.GetString(CType(c, GroupBox).Name)
+        ElseIf TypeOf (c) Is Button Then
+            CType(c, Button).Text = cult.GetString(CType(c, Button).Name)
+        ElseIf TypeOf (c) Is CheckBox Then
+            CType(c, CheckBox).Text = cult.GetString(CType(c, CheckBox).Name)
+        ElseIf TypeOf (c) Is RadioButton Then
+            CType(c, RadioButton).Text = cult.GetString(CType(c, RadioButton).Name)
+        End If
+
+    End Sub
+
+End Class
+#End Region
+
+Public Class Util
+    ''' <summary>
+    ''' Column 0 of the first table becomes each item's value and column 1 its text, both trimmed.
+    ''' An empty DSN falls back to DBUtil.DSNToUse.
+    ''' </summary>
+    Public Shared Sub CaricaCombo(ByVal Combo As ComboBox, ByVal StrSql As String, Optional ByVal ID_Default As String = "0", Optional ByVal ConRigaIniziale As Boolean = False, Optional ByVal TestoRigaIniziale As String = "-- Selezionare --", Optional ByVal MostraValoriMaiuscoli As Boolean = False, Optional ByVal DSN As String = "")
+        Dim dts As New DataSet, index As Integer
+        Combo.BeginUpdate()
+
+        dts = DBUtil.GetDTS(StrSql, IIf(DSN = "", DBUtil.DSNToUse, DSN))
+        ' With no rows righe is -1 and the loop below does not run.
+        Dim righe As Integer = dts.Tables(0).Rows.Count - 1
+        'preparo la combo
+        Dim objVoce As New SVListViewItem
+        Combo.Items.Clear()
+        If ConRigaIniziale Then
+            objVoce = New SVListViewItem
+            objVoce.Text = IIf(MostraValoriMaiuscoli, UCase(TestoRigaIniziale), TestoRigaIniziale)
+            objVoce.value = 0
+            Combo.Items.Add(objVoce)
+            objVoce = Nothing
+        End If
+
+        For index = 0 To righe
+            objVoce = New SVListViewItem
+            objVoce.Text = IIf(MostraValoriMaiuscoli, UCase(Trim(dts.Tables(0).Rows(index).Item(1).ToString)), Trim(dts.Tables(0).Rows(index).Item(1).ToString))
+            objVoce.value = Trim(dts.Tables(0).Rows(index).Item(0).ToString)
+            Combo.Items.Add(objVoce)
+
+            objVoce = Nothing
+        Next
+
+        ' ID_Default "0" means no particular default. The leading row is selected when present,
+        ' otherwise the first data row. Any other value is matched against item values; with no
+        ' match the index is -1 and nothing is selected.
+        If ID_Default = "0" Then
+            If ConRigaIniziale Then
+                Combo.SelectedIndex = TrovaIndiceCombo(Combo, IIf(MostraValoriMaiuscoli, UCase(TestoRigaIniziale), TestoRigaIniziale), True)
+            Else
+                If dts.Tables(0).Rows.Count > 0 Then
+                    ' The string "0" converts to index 0 here.
+                    Combo.SelectedIndex = ID_Default
+                End If
+            End If
+        Else
+            Combo.SelectedIndex = Util.TrovaIndiceCombo(Combo, ID_Default)
+        End If
+        Combo.DisplayMember = "Text"
+        Combo.ValueMember = "Value"
+        Combo.EndUpdate()
+        dts = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Same filling and selection rules as the overload above, on a DataSet the caller already
+    ''' holds. It needs at least one table.
+    ''' </summary>
+    Public Shared Sub CaricaCombo(ByVal Combo As ComboBox, ByVal dts As DataSet, Optional ByVal ID_Default As String = "0", Optional ByVal ConRigaIniziale As Boolean = False, Optional ByVal TestoRigaIniziale As String = "-- Selezionare --", Optional ByVal MostraValoriMaiuscoli As Boolean = False)
+        Dim index As Integer
+        Combo.BeginUpdate()
+
+        Dim righe As Integer = dts.Tables(0).Rows.Count - 1
+        'preparo la combo
+        Dim objVoce As New SVListViewItem
+        Combo.Items.Clear()
+        If ConRigaIniziale Then
+            objVoce = New SVListViewItem
+            objVoce.Text = IIf(MostraValoriMaiuscoli, UCase(TestoRigaIniziale), TestoRigaIniziale)
+            objVoce.value = 0
+            Combo.Items.Add(objVoce)
+            objVoce = Nothing
+        End If
+
+        For index = 0 To righe
+            objVoce = New SVListViewItem
+            objVoce.Text = IIf(MostraValoriMaiuscoli, UCase(Trim(dts.Tables(0).Rows(index).Item(1).ToString)), Trim(dts.Tables(0).Rows(index).Item(1).ToString))
+            objVoce.value = Trim(dts.Tables(0).Rows(index).Item(0).ToString)
+            Combo.Items.Add(objVoce)
+
+            objVoce = Nothing
+        Next
+
+        If ID_Default = "0" Then
+            If ConRigaIniziale Then
+                Combo.SelectedIndex = TrovaIndiceCombo(Combo, IIf(MostraValoriMaiuscoli, UCase(TestoRigaIniziale), TestoRigaIniziale), True)
+            Else
+                If dts.Tables(0).Rows.Count > 0 Then
+                    Combo.SelectedIndex = ID_Default
+                End If
+            End If
+        Else
+            Combo.SelectedIndex = Util.TrovaIndiceCombo(Combo, ID_Default)
+        End If
+        Combo.DisplayMember = "Text"
+        Combo.ValueMember = "Value"
+        Combo.EndUpdate()
+
+    End Sub
+
+    ''' <summary>
+    ''' Returns the first item whose value equals Value ignoring case, or whose text does when
+    ''' FindInText is set. Returns -1 when none matches. Every item must be an SVListViewItem.
+    ''' </summary>
+    Public Shared Function TrovaIndiceCombo(ByVal Combo As ComboBox, ByVal Value As String, Optional ByVal FindInText As Boolean = False) As Integer
+        Dim objVoce As New SVListViewItem, result As Integer = -1
+        If FindInText Then
+            For Each objVoce In Combo.Items
+
+                If UCase(objVoce.Text) = UCase(Value) Then
+                    result = Combo.Items.IndexOf(objVoce)
+                    Exit For
+                End If
+            Next
+        Else
+            For Each objVoce In Combo.Items
+
+                If UCase(objVoce.value) = UCase(Value) Then
+                    result = Combo.Items.IndexOf(objVoce)
+                    Exit For
+                End If
+
+            Next
+        End If
+
+        TrovaIndiceCombo = result
+        objVoce = Nothing
+    End Function
+
+#Region "Classe Dbparameter"
+
+    ''' <summary>
+    ''' Each entry is an ArrayList of key, SqlDbType and value, stored in a VB Collection under its
+    ''' key. Collection keys ignore case, and adding a key already present throws ArgumentException.
+    ''' </summary>
+    Public Class Dbparameter
+
+        Private Parametri As Collection = New Collection
+        Private ChiaveTipoValore As ArrayList
+
+        Public Sub Add(ByVal key As String, ByVal SqlType As SqlDbType, ByVal value As Object)
+            ChiaveTipoValore = New ArrayList
+            ChiaveTipoValore.Add(key)
+            ChiaveTipoValore.Add(SqlType)
+            ChiaveTipoValore.Add(value)
+            Parametri.Add(ChiaveTipoValore, key)
+            ChiaveTipoValore = Nothing
+        End Sub
+
+        ''' <summary>
+        ''' The type's name is parsed as a DbType member name, so Int32 gives DbType.Int32 and then
+        ''' SqlDbType.Int. Byte[] has no such member and is mapped to Binary by hand.
+        ''' </summary>
+        Private Function GetDBType(ByVal theType As System.Type) As SqlDbType
+            Dim param As New SqlClient.SqlParameter()
+            Dim tc As System.ComponentModel.TypeConverter
+            tc = System.ComponentModel.TypeDescriptor.GetConverter(param.DbType)
+            If tc.CanConvertFrom(theType) Then
+                param.DbType = tc.ConvertFrom(theType.Name)
+            Else
+                Try
+                    If theType.Name = "Byte[]" Then
+                        param.DbType = DbType.Binary
+                    Else
+                        param.DbType = tc.ConvertFrom(theType.Name)
+                    End If
+                Catch ex As Exception
+                    'Do Nothing // The default Type (nvarchar) will be used
+                End Try
+            End If
+            Return param.SqlDbType
+        End Function
+
+        ''' <summary>
+        ''' SqlType must be a System.Type here; the SqlDbType is derived from it.
+        ''' </summary>
+        Public Sub Add(ByVal key As String, ByVal SqlType As Object, ByVal value As Object)
+            ChiaveTipoValore = New ArrayList
+            ChiaveTipoValore.Add(key)
+            ChiaveTipoValore.Add(GetDBType(SqlType))
+            ChiaveTipoValore.Add(value)
+            Parametri.Add(ChiaveTipoValore, key)
+            ChiaveTipoValore = Nothing
+        End Sub
+
+        Public Sub Clear()
+            Parametri.Clear()
+        End Sub
+
+        Public Sub Remove(ByVal key As String)
+            Parametri.Remove(key)
+        End Sub
+
+        ''' <summary>
+        ''' A missing key returns Nothing, which as an SqlDbType is 0, SqlDbType.BigInt, rather than
+        ''' an error.
+        ''' </summary>
+        Public Function Type(ByVal key As String) As SqlDbType
+            Try
+                ChiaveTipoValore = Parametri(key)
+                Return ChiaveTipoValore(1)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        Public Function Value(ByVal key As String) As Object
+            Try
+                ChiaveTipoValore = Parametri(key)
+                Return ChiaveTipoValore(2)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' An integer Index is 1-based, as in any VB Collection; a string is looked up as a key.
+        ''' </summary>
+        Public Function Key(ByVal Index As Object) As Object
+            Try
+                ChiaveTipoValore = Parametri(Index)
+                Return ChiaveTipoValore(0)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        Public Function Count() As Integer
+            Try
+                Return Parametri.Count
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        Public Function Item(ByVal index As Integer) As Dbparameter
+            Try
+                Return Parametri.Item(index)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        Public Function Item(ByVal Key As String) As Dbparameter
+            Try
+                Return Parametri.Item(Key)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+
+        End Function
+
+    End Class
+#End Region
+
+End Class
