@@ -110,6 +110,7 @@ namespace Cryptolib
             using (FileStream fs = new FileStream(OutFile, FileMode.Create, FileAccess.Write))
             {
                 byte[] bytes = new byte[(int)(ms.Length) + 1];
+                ms.Position = 0; // the whole stream, wherever the caller left it (FileToMemory leaves it at the end)
                 ms.Read(bytes, 0, (int)(ms.Length));
                 fs.Write(bytes, 0, (int)(ms.Length));
             }

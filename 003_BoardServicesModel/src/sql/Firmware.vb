@@ -1,4 +1,3 @@
-Imports DBUtil.SQL
 Namespace sql
 Public Class Firmware
     Public Property IdFirmware As Integer
@@ -23,7 +22,7 @@ Public Class Firmware
 
         Dim ClassToReturn As New Firmware
         Dim DSloadToUse As New DataSet
-        DSloadToUse = DBUtil.SQL.DBUtil.GetDTS("Select * from fw where idfw=" & MyId, DSNToUse)
+        DSloadToUse = DBUtil.GetDTS("Select * from fw where idfw=" & MyId, DSNToUse)
         If DSloadToUse.Tables.Item(0).Rows.Count > 0 Then
             ClassToReturn.IdFirmware = DSloadToUse.Tables.Item(0).Rows(0).Item("idfw").ToString
             If Not IsDBNull(DSloadToUse.Tables.Item(0).Rows(0).Item("Guid")) Then
@@ -77,7 +76,7 @@ Public Class Firmware
         If Not IsNothing(Me.fwfile) Then
             ParamColl.Add("@fwfile", SqlDbType.Image, Me.fwfile)
         End If
-        Res = DBUtil.SQL.DBUtil.InsertInDB("fw", ParamColl, DSNToUse)
+        Res = DBUtil.InsertInDB("fw", ParamColl, DSNToUse)
         If Res > 0 Then
             Me.IdFirmware = Res
         End If
@@ -87,7 +86,7 @@ Public Class Firmware
         Dim ListToReturn As New List(Of Firmware)
         Dim [myClass] As Firmware
         Dim DStoUse As New DataSet
-        DStoUse = DBUtil.SQL.DBUtil.GetDTS("Select idfw from fw where " & whereCondition, DSNToUse)
+        DStoUse = DBUtil.GetDTS("Select idfw from fw where " & whereCondition, DSNToUse)
         For c = 0 To DStoUse.Tables.Item(0).Rows.Count - 1
             [myClass] = New Firmware
             [myClass] = [myClass].FindById(DStoUse.Tables.Item(0).Rows(c).Item(0), DSNToUse)
@@ -105,7 +104,7 @@ Public Class Firmware
         If Not System.Guid.TryParse(MyGuid, ParsedGuid) Then
             Return Nothing
         End If
-        DSloadToUse = DBUtil.SQL.DBUtil.GetDTS("Select * from fw where Guid='" & ParsedGuid.ToString & "'", DSNToUse)
+        DSloadToUse = DBUtil.GetDTS("Select * from fw where Guid='" & ParsedGuid.ToString & "'", DSNToUse)
         If DSloadToUse.Tables.Item(0).Rows.Count > 0 Then
             ClassToReturn.IdFirmware = DSloadToUse.Tables.Item(0).Rows(0).Item("idfw").ToString
             If Not IsDBNull(DSloadToUse.Tables.Item(0).Rows(0).Item("Guid")) Then
@@ -149,7 +148,7 @@ Public Class Firmware
         ParamColl.Add("@Deploy", SqlDbType.Bit, Me.Deploy)
         If Not IsNothing(Me.fwfile) AndAlso Me.fwfile.Count > 0 Then ParamColl.Add("@fwfile", SqlDbType.Image, Me.fwfile)
 
-        Return DBUtil.SQL.DBUtil.UpdateInDB("fw", ParamColl, WhereCondCollection, DSNToUse)
+        Return DBUtil.UpdateInDB("fw", ParamColl, WhereCondCollection, DSNToUse)
     End Function
 End Class
 End Namespace

@@ -1,5 +1,4 @@
 Imports System.Data
-Imports DBUtil.SQL
 
 Namespace sql
 Public Class LogAccess
@@ -109,7 +108,7 @@ Public Class LogAccess
     Public Function FindById(MyId As Integer, DSNToUse As String) As LogAccess
         Dim myLogAccess As New LogAccess
         Dim myDS As New DataSet
-        myDS = DBUtil.SQL.DBUtil.GetDTS("Select * from LogAccess where IdLogAccess=" & MyId, DSNToUse)
+        myDS = DBUtil.GetDTS("Select * from LogAccess where IdLogAccess=" & MyId, DSNToUse)
         If myDS.Tables(0).Rows.Count > 0 Then
             myLogAccess.IdLogAccess = myDS.Tables(0).Rows(0)("IdLogAccess").ToString()
             If Not IsDBNull(myDS.Tables(0).Rows(0)("Guid")) Then
@@ -149,7 +148,7 @@ Public Class LogAccess
         If Not IsNothing(Operazione) Then dbParameter.Add("@Operazione", SqlDbType.VarChar, Operazione)
         If Not IsNothing(AppVersion) Then dbParameter.Add("@AppVersion", SqlDbType.VarChar, AppVersion)
         If Not IsNothing(UserName) Then dbParameter.Add("@UserName", SqlDbType.VarChar, UserName)
-        idNewLogAccess = DBUtil.SQL.DBUtil.InsertInDB("LogAccess", dbParameter, DSNToUse)
+        idNewLogAccess = DBUtil.InsertInDB("LogAccess", dbParameter, DSNToUse)
         If idNewLogAccess > 0 Then IdLogAccess = idNewLogAccess
         Return idNewLogAccess
     End Function
@@ -158,7 +157,7 @@ Public Class LogAccess
         Dim myListLogAccess As New List(Of LogAccess)
         Dim myLogAccess As LogAccess
         Dim myDS As New DataSet
-        myDS = DBUtil.SQL.DBUtil.GetDTS("Select IdLogAccess from LogAccess where " & whereCondition, DSNToUse)
+        myDS = DBUtil.GetDTS("Select IdLogAccess from LogAccess where " & whereCondition, DSNToUse)
         For i As Integer = 0 To myDS.Tables(0).Rows.Count - 1
             myLogAccess = New LogAccess()
             myLogAccess = myLogAccess.FindById(myDS.Tables(0).Rows(i)(0), DSNToUse)
@@ -172,7 +171,7 @@ Public Class LogAccess
     Public Function FindByGuid(MyGuid As String, DSNToUse As String) As LogAccess
         Dim myLogAccess As New LogAccess
         Dim myDS As New DataSet
-        myDS = DBUtil.SQL.DBUtil.GetDTS("Select * from LogAccess where Guid='" & Replace(MyGuid, "'", "''") & "'", DSNToUse)
+        myDS = DBUtil.GetDTS("Select * from LogAccess where Guid='" & Replace(MyGuid, "'", "''") & "'", DSNToUse)
         If myDS.Tables(0).Rows.Count > 0 Then
             myLogAccess.IdLogAccess = myDS.Tables(0).Rows(0)("IdLogAccess").ToString()
             If Not IsDBNull(myDS.Tables(0).Rows(0)("Guid")) Then
@@ -214,7 +213,7 @@ Public Class LogAccess
         dbParameter.Add("@Operazione", SqlDbType.VarChar, Operazione)
         dbParameter.Add("@AppVersion", SqlDbType.VarChar, AppVersion)
         dbParameter.Add("@UserName", SqlDbType.VarChar, UserName)
-        count = DBUtil.SQL.DBUtil.UpdateInDB("LogAccess", dbParameter, dbCondition, DSNToUse)
+        count = DBUtil.UpdateInDB("LogAccess", dbParameter, dbCondition, DSNToUse)
         Return count
     End Function
 

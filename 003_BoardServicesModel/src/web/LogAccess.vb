@@ -1,5 +1,4 @@
-Imports DbUtil.web
-Imports DbUtil.web.util
+Imports BoardServicesModel.Util
 Namespace web
 Public Class LogAccess
     Public Property IdLogAccess As Integer
@@ -28,7 +27,7 @@ Public Class LogAccess
 
         Dim ClassToReturn As New LogAccess
         Dim DSloadToUse As New DataSet
-        DSloadToUse = DbUtil.web.DbUtil.GetDTS("Select * from LogAccess where IdLogAccess=" & MyId, DSNToUse, False)
+        DSloadToUse = DbUtil.GetDTS("Select * from LogAccess where IdLogAccess=" & MyId, DSNToUse)
         If DSloadToUse.Tables.Item(0).Rows.Count > 0 Then
             ClassToReturn.IdLogAccess = DSloadToUse.Tables.Item(0).Rows(0).Item("IdLogAccess").ToString
             If Not IsDBNull(DSloadToUse.Tables.Item(0).Rows(0).Item("Guid")) Then
@@ -86,7 +85,7 @@ Public Class LogAccess
         If Not IsNothing(Me.UserName) Then
             ParamColl.Add("@UserName", SqlDbType.VarChar, Me.UserName)
         End If
-        Res = DbUtil.web.DbUtil.InsertInDB("LogAccess", ParamColl, DSNToUse)
+        Res = DbUtil.InsertInDB("LogAccess", ParamColl, DSNToUse)
         If Res > 0 Then
             Me.IdLogAccess = Res
         End If
@@ -96,7 +95,7 @@ Public Class LogAccess
         Dim ListToReturn As New List(Of LogAccess)
         Dim [myClass] As LogAccess
         Dim DStoUse As New DataSet
-        DStoUse = DbUtil.web.DbUtil.GetDTS("Select IdLogAccess from LogAccess where " & whereCondition, DSNToUse, False)
+        DStoUse = DbUtil.GetDTS("Select IdLogAccess from LogAccess where " & whereCondition, DSNToUse)
         For c = 0 To DStoUse.Tables.Item(0).Rows.Count - 1
             [myClass] = New LogAccess
             [myClass] = [myClass].FindById(DStoUse.Tables.Item(0).Rows(c).Item(0), DSNToUse)
@@ -114,7 +113,7 @@ Public Class LogAccess
         If Not System.Guid.TryParse(MyGuid, ParsedGuid) Then
             Return Nothing
         End If
-        DSloadToUse = DbUtil.web.DbUtil.GetDTS("Select * from LogAccess where Guid='" & ParsedGuid.ToString & "'", DSNToUse, False)
+        DSloadToUse = DbUtil.GetDTS("Select * from LogAccess where Guid='" & ParsedGuid.ToString & "'", DSNToUse)
         If DSloadToUse.Tables.Item(0).Rows.Count > 0 Then
             ClassToReturn.IdLogAccess = DSloadToUse.Tables.Item(0).Rows(0).Item("IdLogAccess").ToString
             If Not IsDBNull(DSloadToUse.Tables.Item(0).Rows(0).Item("Guid")) Then
@@ -157,7 +156,7 @@ Public Class LogAccess
         ParamColl.Add("@Operazione", SqlDbType.VarChar, Me.Operazione)
         ParamColl.Add("@AppVersion", SqlDbType.VarChar, Me.AppVersion)
         ParamColl.Add("@UserName", SqlDbType.VarChar, Me.UserName)
-        Return DbUtil.web.DbUtil.UpdateInDB("LogAccess", ParamColl, WhereCondCollection, DSNToUse)
+        Return DbUtil.UpdateInDB("LogAccess", ParamColl, WhereCondCollection, DSNToUse)
     End Function
 End Class
 End Namespace

@@ -385,3 +385,134 @@ Public Class DBUtil
 
 
 End Class
+
+''' <summary>
+''' Holds Dbparameter, so that Util.Dbparameter names it as it did in the program's utility.vb.
+''' </summary>
+Public Class Util
+#Region "Classe Dbparameter"
+
+    ''' <summary>
+    ''' Each entry is an ArrayList of key, SqlDbType and value, stored in a VB Collection under its
+    ''' key. Collection keys ignore case, and adding a key already present throws ArgumentException.
+    ''' </summary>
+    Public Class Dbparameter
+
+        Private Parametri As Collection = New Collection
+        Private ChiaveTipoValore As ArrayList
+
+        Public Sub Add(ByVal key As String, ByVal SqlType As SqlDbType, ByVal value As Object)
+            ChiaveTipoValore = New ArrayList
+            ChiaveTipoValore.Add(key)
+            ChiaveTipoValore.Add(SqlType)
+            ChiaveTipoValore.Add(value)
+            Parametri.Add(ChiaveTipoValore, key)
+            ChiaveTipoValore = Nothing
+        End Sub
+
+        ''' <summary>
+        ''' The type's name is parsed as a DbType member name, so Int32 gives DbType.Int32 and then
+        ''' SqlDbType.Int. Byte[] has no such member and is mapped to Binary by hand.
+        ''' </summary>
+        Private Function GetDBType(ByVal theType As System.Type) As SqlDbType
+            Dim param As New SqlClient.SqlParameter()
+            Dim tc As System.ComponentModel.TypeConverter
+            tc = System.ComponentModel.TypeDescriptor.GetConverter(param.DbType)
+            If tc.CanConvertFrom(theType) Then
+                param.DbType = tc.ConvertFrom(theType.Name)
+            Else
+                Try
+                    If theType.Name = "Byte[]" Then
+                        param.DbType = DbType.Binary
+                    Else
+                        param.DbType = tc.ConvertFrom(theType.Name)
+                    End If
+                Catch ex As Exception
+                    'Do Nothing // The default Type (nvarchar) will be used
+                End Try
+            End If
+            Return param.SqlDbType
+        End Function
+
+        ''' <summary>
+        ''' SqlType must be a System.Type here; the SqlDbType is derived from it.
+        ''' </summary>
+        Public Sub Add(ByVal key As String, ByVal SqlType As Object, ByVal value As Object)
+            ChiaveTipoValore = New ArrayList
+            ChiaveTipoValore.Add(key)
+            ChiaveTipoValore.Add(GetDBType(SqlType))
+            ChiaveTipoValore.Add(value)
+            Parametri.Add(ChiaveTipoValore, key)
+            ChiaveTipoValore = Nothing
+        End Sub
+
+        Public Sub Clear()
+            Parametri.Clear()
+        End Sub
+
+        Public Sub Remove(ByVal key As String)
+            Parametri.Remove(key)
+        End Sub
+
+        ''' <summary>
+        ''' A missing key returns Nothing, which as an SqlDbType is 0, SqlDbType.BigInt, rather than
+        ''' an error.
+        ''' </summary>
+        Public Function Type(ByVal key As String) As SqlDbType
+            Try
+                ChiaveTipoValore = Parametri(key)
+                Return ChiaveTipoValore(1)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        Public Function Value(ByVal key As String) As Object
+            Try
+                ChiaveTipoValore = Parametri(key)
+                Return ChiaveTipoValore(2)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' An integer Index is 1-based, as in any VB Collection; a string is looked up as a key.
+        ''' </summary>
+        Public Function Key(ByVal Index As Object) As Object
+            Try
+                ChiaveTipoValore = Parametri(Index)
+                Return ChiaveTipoValore(0)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        Public Function Count() As Integer
+            Try
+                Return Parametri.Count
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        Public Function Item(ByVal index As Integer) As Dbparameter
+            Try
+                Return Parametri.Item(index)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        Public Function Item(ByVal Key As String) As Dbparameter
+            Try
+                Return Parametri.Item(Key)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+
+        End Function
+
+    End Class
+#End Region
+End Class
