@@ -87,14 +87,14 @@ namespace UsbIoInterface2
         }
 
         /// <summary>
-        /// Clears state without closing the device handle. The disconnected callback is not raised
+        /// Closes the device handle and clears state. The disconnected callback is not raised
         /// here.
         /// </summary>
         public void disconnect()
         {
             if (HidDevice != null)
             {
-                HidDevice.ReadReport(deviceDataReceived_Elapsed);
+                HidDevice.Close();
                 HidDevice.Removed -= deviceDisconnected_Elapsed;
                 HidDevice = null;
             }
@@ -129,6 +129,7 @@ namespace UsbIoInterface2
             HidDevice.Removed -= deviceDisconnected_Elapsed;
             HidDevice.Close();
             HidDevice = null;
+            connected = false;
             if (deviceDisconnectedCallback != null) deviceDisconnectedCallback(new asyncResult(  null, true, vid, pid));
         }
 

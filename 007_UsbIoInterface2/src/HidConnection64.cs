@@ -86,13 +86,13 @@ namespace UsbIoInterface2
         }
 
         /// <summary>
-        /// Drops the device without closing it, and does not raise the disconnected callback.
+        /// Closes and drops the device, and does not raise the disconnected callback.
         /// </summary>
         public void disconnect()
         {
             if (HidDevice != null)
             {
-                HidDevice.ReadReport(deviceDataReceived_Elapsed);
+                HidDevice.Close();
                 HidDevice.Removed -= deviceDisconnected_Elapsed;
                 HidDevice = null;
                 
@@ -128,6 +128,7 @@ namespace UsbIoInterface2
             HidDevice.Removed -= deviceDisconnected_Elapsed;
             HidDevice.Close();
             HidDevice = null;
+            connected = false;
             if (deviceDisconnectedCallback != null) deviceDisconnectedCallback(new asyncResult(  null, true, vid, pid));
         }
 

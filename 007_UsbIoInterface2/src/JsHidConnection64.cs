@@ -91,7 +91,7 @@ namespace UsbIoInterface2
 
         /// <summary>
         /// Unlike the other variants, this raises deviceDisconnected with the captured IDs. It
-        /// still leaves the handle unclosed.
+        /// also closes the handle.
         /// </summary>
         public void disconnect()
         {
@@ -102,7 +102,7 @@ namespace UsbIoInterface2
                 // them.
                 int vid = HidDevice.Attributes.VendorId;
                 int pid = HidDevice.Attributes.ProductId;
-                HidDevice.ReadReport(deviceDataReceived_Elapsed);
+                HidDevice.Close();
                 HidDevice.Removed -= deviceDisconnected_Elapsed;
                 HidDevice = null;
                 if (deviceDisconnectedCallback != null) deviceDisconnectedCallback(new asyncResult(null, true, vid, pid));
@@ -138,6 +138,7 @@ namespace UsbIoInterface2
             HidDevice.Removed -= deviceDisconnected_Elapsed;
             HidDevice.Close();
             HidDevice = null;
+            connected = false;
             if (deviceDisconnectedCallback != null) deviceDisconnectedCallback(new asyncResult(  null, true, vid, pid));
         }
 

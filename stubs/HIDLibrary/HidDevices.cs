@@ -1,20 +1,21 @@
 // Stand-in for the HIDLibrary USB HID layer (no registry serves it): only the members that
-// UsbIoInterface2 calls. Devices are the stand-ins registered in this folder; none is plugged yet.
+// UsbIoInterface2 calls. The devices behind it are the device stand-ins of this folder
+// (Device.cs), plugged and unplugged through the control file (Control.cs).
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Threading;
 
 namespace HIDLibrary
 {
     public static class HidDevices
     {
-        internal static readonly List<HidDevice> Plugged = new List<HidDevice>();
-
-        /// <summary>The plugged devices with this vendor and product ID.</summary>
+        /// <summary>A new handle on each plugged device with this vendor and product ID.</summary>
         public static HidDevice[] Enumerate(int vendorId, int productId)
         {
-            lock (Plugged)
-                return Plugged.Where(d => d.Attributes.VendorId == vendorId && d.Attributes.ProductId == productId).ToArray();
+            Control.Start();
+            return Device.Plugged().Where(d => d.VendorId == vendorId && d.ProductId == productId)
+                         .Select(d => new HidDevice(d)).ToArray();
         }
     }
 
@@ -42,27 +43,76 @@ namespace HIDLibrary
     public delegate void ReadReportCallback(HidReport report);
     public delegate void RemovedEventHandler();
 
-    public abstract class HidDevice
+    /// <summary>
+    /// One open handle on a device. Each handle gets the replies to what it wrote and the reports
+    /// the device sends by itself; input reports wait in order until a read is armed.
+    /// </summary>
+    public class HidDevice
     {
+        private readonly Device device;
+        private readonly Queue<HidReport> reports = new Queue<HidReport>();
+        private ReadReportCallback pending;
         public HidDeviceAttributes Attributes { get; } = new HidDeviceAttributes();
         public event RemovedEventHandler Removed;
         public bool IsOpen { get; private set; }
 
-        protected HidDevice(int vendorId, int productId)
+        internal HidDevice(Device device)
         {
-            Attributes.VendorId = vendorId;
-            Attributes.ProductId = productId;
+            this.device = device;
+            Attributes.VendorId = device.VendorId;
+            Attributes.ProductId = device.ProductId;
         }
 
-        public void Open() { IsOpen = true; }
-        public void Close() { IsOpen = false; }
+        public void Open() { IsOpen = true; device.Attach(this); }
 
-        /// <summary>Writes one output report: byte 0 is the report id.</summary>
-        public abstract bool Write(byte[] data);
+        public void Close()
+        {
+            Drop();
+            device.Detach(this);
+        }
 
-        /// <summary>Calls back once with the next input report the device sends.</summary>
-        public abstract void ReadReport(ReadReportCallback callback);
+        /// <summary>Writes one output report: byte 0 is the report id. False once unplugged.</summary>
+        public bool Write(byte[] data)
+        {
+            return IsOpen && device.Receive(this, data);
+        }
 
-        protected void RaiseRemoved() { Removed?.Invoke(); }
+        /// <summary>Calls back once, on a pool thread, with the next input report.</summary>
+        public void ReadReport(ReadReportCallback callback)
+        {
+            HidReport report = null;
+            lock (reports)
+            {
+                if (!IsOpen) return;
+                if (reports.Count > 0) report = reports.Dequeue(); else pending = callback;
+            }
+            if (report != null) ThreadPool.QueueUserWorkItem(_ => callback(report));
+        }
+
+        internal void Deliver(byte[] data)
+        {
+            var report = new HidReport(0, data);
+            ReadReportCallback callback;
+            lock (reports)
+            {
+                if (!IsOpen) return;
+                callback = pending;
+                pending = null;
+                if (callback == null) { reports.Enqueue(report); return; }
+            }
+            ThreadPool.QueueUserWorkItem(_ => callback(report));
+        }
+
+        /// <summary>The device is gone: nothing more is delivered, Removed is raised on a pool thread.</summary>
+        internal void RaiseRemoved()
+        {
+            Drop();
+            ThreadPool.QueueUserWorkItem(_ => { try { Removed?.Invoke(); } catch (Exception) { } });
+        }
+
+        private void Drop()
+        {
+            lock (reports) { IsOpen = false; pending = null; reports.Clear(); }
+        }
     }
 }
