@@ -29,7 +29,7 @@ Public Class Avvio
                 ' mn is reused while it exists; ChiusuraMain resets it to Nothing so a fresh Main
                 ' is built next time.
                 If IsNothing(mn) Then
-                    mn = New Main(CInt(GestoreAvvio), cmbLingua.SelectedItem.value)
+                    mn = New Main(GestoreAvvio, cmbLingua.SelectedItem.value)
                 Else
                     mn.Gestore = GestoreAvvio
                     mn.culture = cmbLingua.SelectedItem.value

@@ -22,7 +22,7 @@ Public Class Bi
     Public IDDevice As String = "Bi"
     Public Vid As String = "1980"
     Public Pid As String = "01"
-    Public USBDevice As hid64
+    Public USBDevice As HidConnection64
     Public padre As Main = Nothing
     Private _culture As String = "it-it"
     Private _Gestore As Integer = 0
@@ -128,7 +128,7 @@ Public Class Bi
         TimerConnessione.Enabled = False
 
         If Microsoft.VisualBasic.IsNothing(USBDevice) Then
-            USBDevice = New hid64
+            USBDevice = New HidConnection64
         End If
 
         If Not USBDevice.isConnected() Then

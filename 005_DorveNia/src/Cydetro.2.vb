@@ -63,7 +63,7 @@ Partial Public Class Cydetro
         ' the end, so polling continues.
         tmrConnection.Enabled = False
         If IsNothing(USBDevice) Then
-            USBDevice = New UsbIoInterface2.hid()
+            USBDevice = New UsbIoInterface2.HidConnection()
         End If
         If Not USBDevice.isConnected() Then
 

@@ -90,7 +90,7 @@ Partial Public Class Cydetro
         Dim byt() As Byte = BitConverter.GetBytes(gest)
         For i As Integer = 0 To 3
             Packet(CodGest_position + 3 - i) = byt(i)
-            If Packet(PacketNumber_position) = 9 Then
+            If PacketNumber = 9 Then
                 Packet(DataStart_position + 3 + 3 - i) = byt(i)
             End If
         Next

@@ -250,7 +250,7 @@ Partial Public Class Cydetro
             Exit Sub
         End If
 
-        Dim AlFw As New fwupload.fw
+        Dim AlFw As New fwupload.FirmwareImage
         Dim packetlist As New ArrayList
         Dim dtFw As New DataSet
 
@@ -305,7 +305,7 @@ Partial Public Class Cydetro
             .Multiselect = False
         End With
 
-        Dim AlFw As New fwupload.fw
+        Dim AlFw As New fwupload.FirmwareImage
         Dim packetlist As New ArrayList
         packetlist.Clear()
 
@@ -384,7 +384,7 @@ Partial Public Class Cydetro
         tempbyte = BitConverter.GetBytes(MyCydetro.CodiceGestore)
         packetlist.Clear()
 
-        Dim fwUpdate As New fwupload.fw
+        Dim fwUpdate As New fwupload.FirmwareImage
 
         ' Each packet carries the byte offset of its chunk (FW_USBPacketLen * i), not its index,
         ' high byte first. CShort raises OverflowException once that offset passes 32767.

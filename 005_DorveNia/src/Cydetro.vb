@@ -53,7 +53,7 @@ Partial Public Class Cydetro
     Public IDDevice As String
     Public Vid As String
     Public Pid As String
-    Public USBDevice As UsbIoInterface2.hid
+    Public USBDevice As UsbIoInterface2.HidConnection
     Public IdProfilo As String
     Public padre As Main
     Public ReceivedServerInformation As Boolean
@@ -64,7 +64,7 @@ Partial Public Class Cydetro
     ''' ArrayList stores Object, so every element read back must be cast to the type that was
     ''' queued. A wrong cast fails only at run time.
     ''' </summary>
-    Public CommandQueue As ArrayList
+    Public CommandQueue As New ArrayList
     ''' <summary>
     ''' A System.Timers.Timer raises Elapsed on a thread-pool thread unless SynchronizingObject is
     ''' set. A handler that touches controls from there must marshal to the UI thread, for example

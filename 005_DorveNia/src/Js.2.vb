@@ -277,7 +277,7 @@ Partial Public Class Js
 
         DebugText = ""
         If IsNothing(JsHidUSBDevice) Then
-            JsHidUSBDevice = New JsHID64
+            JsHidUSBDevice = New JsHidConnection64
 
         End If
 

@@ -556,7 +556,7 @@ Partial Public Class Js
 
 
     If IsNothing(JsHidUSBDevice) Then
-      JsHidUSBDevice = New UsbIoInterface2.JsHID64
+      JsHidUSBDevice = New UsbIoInterface2.JsHidConnection64
     End If
     If Not JsHidUSBDevice.isConnected Then
       ' Vid and Pid are hex strings; the "&H" prefix makes CInt parse them as hex, e.g. "04D8"

@@ -29,13 +29,12 @@ Partial Public Class Js
     Private components As System.ComponentModel.IContainer
 
     Public cult As System.Resources.ResourceManager
-    Public JsHidUSBDevice As UsbIoInterface2.JsHID64
+    Public JsHidUSBDevice As UsbIoInterface2.JsHidConnection64
     Private MyJsDebug As JsDebug
     Private DebugText As String
     Public IDDevice As String
     Public Vid As String
     Public Pid As String
-    Public Programming As Boolean
     Public padre As Main
     Public ListaPrezzi As TabellaPrezzi
     ''' <summary>
@@ -43,6 +42,7 @@ Partial Public Class Js
     ''' lives.
     ''' </summary>
     Private writeCommandElapsedCallBack As AsyncCallback
+    Private Delegate Sub EseguiAsincrono()
     Private writeCommandErrorCallBack As AsyncCallback
     ''' <summary>
     ''' System.Timers.Timer raises Elapsed on a thread-pool thread unless SynchronizingObject is
@@ -98,7 +98,6 @@ Partial Public Class Js
 #Region "USB"
 
     Public InTransfer As Boolean
-    Public TransferFailed As Boolean
 
     'Gestione dei Fasci di prezzo del SV
     Private FasceResponse As JsFasceResponse

@@ -93,4 +93,52 @@ Public Class JsEnum
 
     End Class
 
+    ''' <summary>
+    ''' Same values as Declaration.JsProfiliTag: the profile byte of a Js tag.
+    ''' </summary>
+    Public Enum ECodiceProfilo
+        TAG_SENZA_LICENZA = 0
+        TAG_VERGINE = 1
+        UTENTE = 3
+    End Enum
+
+    ''' <summary>
+    ''' Price type byte of each entry of a price-list packet.
+    ''' </summary>
+    Public Enum TipiPrezzo
+        Contanti = 1
+        Cashless = 2
+        Gruppo3 = 3
+        Gruppo4 = 4
+    End Enum
+
+    ''' <summary>
+    ''' Command codes, as in JsUSBEnum.Command; only used to label the log. No command builds Audit
+    ''' or Reset, so their codes are unknown.
+    ''' </summary>
+    Public Enum ElencoComandiUsb
+        Audit = 0
+        Reset = 1
+        GetInfo = 52
+        PriceList = 59
+        Configurazione = 60
+        FwUpdate = 61
+        CambiaGestore = 62
+        InfoGestore = 64
+        ConfigEnd = 66
+    End Enum
+
+    Public Enum ListaComandiVersioneEnum
+        COMANDO_VERSIONE_1 = 1
+        COMANDO_VERSIONE_2 = 2
+    End Enum
+
+    ''' <summary>
+    ''' Same values as JsUSBEnum.SubCommand.LeggiConfigurazione / ScriviConfigurazione.
+    ''' </summary>
+    Public Enum ListaComandiConfigEnum
+        READ = 85
+        WRITE = 170
+    End Enum
+
 End Class

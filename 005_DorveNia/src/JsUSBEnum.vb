@@ -18,6 +18,15 @@ Public Class JsUSBEnum
         Public Shared FwUpdateStart As Byte = 179
     End Class
 
+    ''' <summary>
+    ''' Byte positions of the command code and of the result in a reply, and the OK result.
+    ''' </summary>
+    Public Class GenericResponse
+        Public Shared command As Integer = 0
+        Public Shared response As Integer = 3
+        Public Shared OK As Byte = 89
+    End Class
+
     Public Class SubCommandResponse
         ''' <summary>
         ''' Some values repeat. PerifericaErrata and NoLicense are both 75, and CheckSumErrato and
@@ -107,3 +116,33 @@ Public Class JsUSBEnum
     End Class
 
 End Class
+
+''' <summary>
+''' Reply codes (command + 112, as JsUSBEnum.CommandResponse; jsFasceTime is the price stream 154);
+''' only used to label the log.
+''' </summary>
+Public Enum CommandType
+    jsConfig = 172
+    jsFasce = 171
+    jsFasceTime = 154
+    jsGetInfo = 164
+    jsFwUpdate = 173
+    jsCambioGestore = 174
+    jsWait = 186
+    jsInfoGestore = 176
+    jsConfigEnd = 178
+End Enum
+
+''' <summary>
+''' Result byte of a reply, as JsUSBEnum.SubCommandResponse; no reply is known to carry
+''' rsUnknownInterface or rsWaitingData. Only used to label the log.
+''' </summary>
+Public Enum ResultType
+    rsKoGestore = 74
+    rsKoPeriferica = 75
+    rsKO = 78
+    rsChecksum = 79
+    rsOk = 89
+    rsUnknownInterface
+    rsWaitingData
+End Enum

@@ -24,8 +24,8 @@ Public Class Main
     Public Shared utente_js As utente_db
     Public Property culture As String = "it-it"
     Public cult As ResourceManager
-    Public CydetroUSBDevice As UsbIoInterface2.hid
-    Public BiUSBDevice As UsbIoInterface2.hid64
+    Public CydetroUSBDevice As UsbIoInterface2.HidConnection
+    Public BiUSBDevice As UsbIoInterface2.HidConnection64
     ''' <summary>
     ''' These values must match the ones in CaricaDispositiviGestiti. The polling timers use these
     ''' fields, not the list.
@@ -51,7 +51,7 @@ Public Class Main
     ''' Gestore and culture are only stored here. They take effect in Main_Load and when panels are
     ''' opened.
     ''' </summary>
-    Public Sub New(CodiceGestore As Integer, Lingua As String)
+    Public Sub New(CodiceGestore As Long, Lingua As String)
         ' This call is required by the designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
@@ -322,6 +322,8 @@ Public Class Main
                         Me.ActivePanel = New Cydetro(Me.Gestore, culture)
                         Me.ActivePanel.Dock = System.Windows.Forms.DockStyle.Fill
                         Me.ActivePanel.padre = Me
+                        Me.ActivePanel.Vid = Cydetro_VID
+                        Me.ActivePanel.Pid = Cydetro_PID
                         Me.sp3.Panel2.Controls.Add(Me.ActivePanel)
                     End If
                     Me.pictureBox2.Visible = True
@@ -656,6 +658,8 @@ Public Class Main
             Me.ActivePanel.ProfiloSalvato = ProfiloScelto
             Me.ActivePanel.Dock = System.Windows.Forms.DockStyle.Fill
             Me.ActivePanel.padre = Me
+            Me.ActivePanel.Vid = Cydetro_VID
+            Me.ActivePanel.Pid = Cydetro_PID
             Me.sp3.Panel2.Controls.Add(Me.ActivePanel)
             Me.pictureBox2.Visible = True
             Me.nascondiControlli("Cydetro")
@@ -967,7 +971,7 @@ Public Class Main
         If trv.SelectedNode.Name = "Programmazione" Then
             tmrConnectionCydetro.Enabled = False
             If IsNothing(CydetroUSBDevice) Then
-                CydetroUSBDevice = New UsbIoInterface2.hid
+                CydetroUSBDevice = New UsbIoInterface2.HidConnection
             End If
             If Not CydetroUSBDevice.isConnected Then
                 ' VID and PID are passed as "&H1971" and "&H04". The callbacks report connected,
@@ -1035,7 +1039,7 @@ Public Class Main
         If trv.SelectedNode.Name = "Programmazione" Then
             tmrConnectionBi.Enabled = False
             If IsNothing(BiUSBDevice) Then
-                BiUSBDevice = New UsbIoInterface2.hid64
+                BiUSBDevice = New UsbIoInterface2.HidConnection64
             End If
             If Not BiUSBDevice.isConnected Then
                 ' This mirrors the Cydetro polling with hid64 and the Bi identifiers.

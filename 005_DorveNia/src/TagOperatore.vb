@@ -8,3 +8,10 @@ Public Class TagOperatore
 
 
 End Class
+
+''' <summary>
+''' Profile code of an operator tag.
+''' </summary>
+Public Enum TagType
+    TagOperatore = 3
+End Enum

@@ -101,7 +101,7 @@ Public Class TelefonoSIM
             ' ExistPhoneNumber returning True always blocks the save. A non-empty
             ' telefonoSIMESISTENTE names what the number is already associated with; otherwise the
             ' number is refused outright. Only a False result reaches the assignment below.
-            If myWs.ExistPhoneNumber(CType(_caller, Cydetro).MyCydetro.Seriale, utente, txttelefono.Text.Trim, telefonoSIMESISTENTE) Then
+            If myWs.ExistPhoneNumber(CType(_caller, Cydetro).MyCydetro.Seriale, Main.utente, txttelefono.Text.Trim, telefonoSIMESISTENTE) Then
                 If telefonoSIMESISTENTE <> "" Then
                     MessageBox.Show(cult.GetString("numero_gia_associato") & telefonoSIMESISTENTE & vbCrLf & " " & cult.GetString("lo_faccio_web_correggere"), cult.GetString("Attenzione"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub

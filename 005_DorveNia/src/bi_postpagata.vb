@@ -15,6 +15,7 @@ Public Class bi_postpagata
         End Set
     End Property
     Public Property Profilo() As Integer = 0
+    Private Delegate Sub UpdateDelegato()
 
     Public Sub New()
         Me.InitializeComponent()

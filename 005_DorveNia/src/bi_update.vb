@@ -160,7 +160,7 @@ Public Class bi_update
 
                 If Not IsNothing(fsByold) Then
 
-                    DataFile = New fwupload.fw().GetStreamBi(fsByold, Ix, SerialeFw)
+                    DataFile = New fwupload.FirmwareImage().GetStreamBi(fsByold, Ix, SerialeFw)
 
                     MyData.FwPacket = GetPacketFwUpdateBi(DataFile, Ix)
 
@@ -188,7 +188,7 @@ Public Class bi_update
         Dim Packets As New ArrayList
         PacketIx = CInt(Int(dataindex / Declaration.FW_Bi_USBPacketLen)) + IIf(dataindex Mod Declaration.FW_Bi_USBPacketLen > 0, 1, 0)
         Packets.Clear()
-        Dim FwBuffer As New fwupload.fw
+        Dim FwBuffer As New fwupload.FirmwareImage
         Dim MyFwPacket() As Byte
         For bs = 0 To PacketIx - 1
             ' Each packet gets its own 32-byte array, so list entries never share one buffer.

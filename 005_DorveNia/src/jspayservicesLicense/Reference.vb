@@ -287,6 +287,9 @@ Namespace jspayservicesLicense
         End Property
     End Class
 
+    ''' <summary>
+    ''' Check e.Error before trusting a returned licence.
+    ''' </summary>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.3056.0")>  _
     Public Delegate Sub requestlicenseCompletedEventHandler(ByVal sender As Object, ByVal e As requestlicenseCompletedEventArgs)
 
@@ -311,6 +314,9 @@ Namespace jspayservicesLicense
         End Property
     End Class
 
+    ''' <summary>
+    ''' Invalidate and request complete independently and can arrive in either order.
+    ''' </summary>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.3056.0")>  _
     Public Delegate Sub invalidatelicenseCompletedEventHandler(ByVal sender As Object, ByVal e As invalidatelicenseCompletedEventArgs)
 
