@@ -249,7 +249,7 @@ namespace UpdateManager
         public static bool IsConnected()
         {
             WebRequest webRequest;
-            webRequest = WebRequest.Create(new Uri("http://updateservices.example/update.asmx"));
+            webRequest = WebRequest.Create(new Uri(System.Configuration.ConfigurationManager.AppSettings["UpdateServerUrl"] ?? "http://updateservices.example/update.asmx"));
             try
             {
                 webRequest.GetResponse().Close();
@@ -336,7 +336,7 @@ namespace UpdateManager
             try
             {
                 logga(LoggerTipo.Info, "WriteRegEdit: Apri dir chiave");
-                RegistryKey rk = Registry.LocalMachine.OpenSubKey("SOFTWARE\\" + nomeCartellaDestinazione, RegistryKeyPermissionCheck.ReadWriteSubTree);
+                RegistryKey rk = Registry.LocalMachine.CreateSubKey("SOFTWARE\\" + nomeCartellaDestinazione, RegistryKeyPermissionCheck.ReadWriteSubTree);
                 logga(LoggerTipo.Info, "ReadRegEdit: Scrivi chiave");
                 rk.SetValue(KeyName.ToUpper(), Value);
                 return true;
@@ -586,6 +586,7 @@ namespace UpdateManager
                 pipeServer = new PipeServer();
                 pipeServer.MessageReceived += new PipeServer.MessageReceivedHandler(RiceviMessaggio);
                 pipeServer.ClientDisconnected += new PipeServer.ClientDisconnectedHandler(ClientDisconnected);
+                if (chiamatoDaProgramma) frmMain_Load(this, EventArgs.Empty); // nascosto il form non si carica: controllo connessione prima di ascoltare
                 pipeServer.Start(pipeName);
             }
             catch (Exception ex)
@@ -946,7 +947,7 @@ namespace UpdateManager
             string newDir = "um";            
             try
             {
-                var tempPath = Path.Combine(Environment.GetEnvironmentVariable("userprofile"), newDir);
+                var tempPath = Path.Combine(Environment.GetEnvironmentVariable("USERPROFILE"), newDir);
                 if (!Directory.Exists(tempPath))
                 {
                     Directory.CreateDirectory(tempPath);

@@ -26,7 +26,6 @@ namespace Updater
         /// <summary>id del gestore (cliente) sul server degli aggiornamenti</summary>
         public int IdGestoreWeb { get; set; }
 
-        private readonly Form owner;
         private readonly IdApplicazione idApp;
         private readonly string exe;
         private readonly string nome;
@@ -37,7 +36,6 @@ namespace Updater
 
         public InterUpdater(Form owner, IdApplicazione idApp, string exe, string nome, string dirProg, string culture)
         {
-            this.owner = owner;
             this.idApp = idApp;
             this.exe = exe;
             this.nome = nome;
