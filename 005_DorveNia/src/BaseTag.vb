@@ -4,7 +4,7 @@ Public Class BaseTag
     Public Property CodiceProfilo As Integer Implements ITagGeneric.CodiceProfilo
     Public Property SerialeCard As Long Implements ITagGeneric.SerialeCard
     Public Property GruppoChiave As Integer
-    Public Property CodiceGestoreChiave As Integer
+    Public Property CodiceGestoreChiave As Long
     Public Property FlagChiave As Byte
     Public Property Seriale As Integer
     Public Property Decimali As Integer

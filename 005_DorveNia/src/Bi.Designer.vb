@@ -87,7 +87,7 @@ Partial Class Bi
         '
         Me.txtProgMultipla.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtProgMultipla.Location = New System.Drawing.Point(694, 5)
-        Me.txtProgMultipla.Maximum = New Decimal(New Integer() {100000, 0, 0, 0})
+        Me.txtProgMultipla.Maximum = New Decimal(New Integer() {255, 0, 0, 0})
         Me.txtProgMultipla.Name = "txtProgMultipla"
         Me.txtProgMultipla.Size = New System.Drawing.Size(70, 20)
         Me.txtProgMultipla.TabIndex = 51

@@ -25,7 +25,7 @@ Public Class Bi
     Public USBDevice As HidConnection64
     Public padre As Main = Nothing
     Private _culture As String = "it-it"
-    Private _Gestore As Integer = 0
+    Private _Gestore As Long = 0
     Public cult As ResourceManager
     Public MyBi As bi_device
     Public Programming As Boolean = False
@@ -55,18 +55,18 @@ Public Class Bi
         End If
     End Sub
 
-    Public Property Gestore As Integer
+    Public Property Gestore As Long
         Get
             Return _Gestore
         End Get
-        Set(value As Integer)
+        Set(value As Long)
             _Gestore = value
             ' MyBi.Gestore is the value written into every command header and compared against
             ' each read card.
             MyBi.Gestore = value
         End Set
     End Property
-    Public Sub New(Gestore As Integer, lingua As String)
+    Public Sub New(Gestore As Long, lingua As String)
         InitializeComponent()
         If Microsoft.VisualBasic.IsNothing(MyBi) Then
             MyBi = New bi_device()
@@ -764,7 +764,7 @@ Public Class Bi
 
             ' Gestore sits in bytes 5–8, low byte first, at the same place CreateHeaderComando
             ' writes it. A card for another Gestore is not shown.
-            If MyBi.Gestore = BitConverter.ToInt32(messaggio, 5) Then
+            If MyBi.Gestore = BitConverter.ToUInt32(messaggio, 5) Then
                 Select Case messaggio(9)
                     Case 5 : VisualizzaCardSetup(messaggio)
                     Case 9
@@ -867,7 +867,7 @@ Public Class Bi
             ' (0x12C) is written 01 2C.
             WriteBlock(2) = {ValoreBattuta(1), ValoreBattuta(0), Matricola(2), Matricola(1), Matricola(0), ByteArray(0), ByteArray(1), Sottoscorta(0)}
             ' Bytes 24–25 carry ValoreBattuta high byte first, matching the read at offset 24.
-            WriteBlock(3) = {BitConverter.GetBytes(CInt(ValoreDecimale))(1), BitConverter.GetBytes(CInt(ValoreDecimale))(0), 0, 0, 0, 0, 0, 0}
+            WriteBlock(3) = New Byte() {BitConverter.GetBytes(CInt(ValoreDecimale))(1), BitConverter.GetBytes(CInt(ValoreDecimale))(0), 0, 0, 0, 0, 0, 0}
             WriteBlock(4) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
             WriteBlock(5) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
             WriteBlock(6) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
@@ -897,7 +897,7 @@ Public Class Bi
             KitNumber = BitConverter.GetBytes(card.NumeroKIT)
             ' Bytes 16–17 hold QuantitaXKit and 18–20 hold NumeroKIT, high byte first, matching
             ' VisualizzaCardOperatore.
-            WriteBlock(2) = {Quantita(1), Quantita(0), KitNumber(2), KitNumber(1), KitNumber(0), 0, 0, 0}
+            WriteBlock(2) = New Byte() {Quantita(1), Quantita(0), KitNumber(2), KitNumber(1), KitNumber(0), 0, 0, 0}
             WriteBlock(3) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
             WriteBlock(4) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
             WriteBlock(5) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
@@ -982,7 +982,7 @@ Public Class Bi
                 ' byte first, then the fixed 32 and 27, then CodiceProfilo. Example: index 300
                 ' gives 2C 01 and a count of 64 gives 40 00. Only the two low bytes of each are
                 ' sent.
-                WriteBlock(0) = {8, BitConverter.GetBytes(index)(0), BitConverter.GetBytes(index)(1), 32, _
+                WriteBlock(0) = New Byte() {8, BitConverter.GetBytes(index)(0), BitConverter.GetBytes(index)(1), 32, _
                                  Dimensioni(0), Dimensioni(1), 27, CodiceProfilo}
                 WriteBlock(1) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
                 WriteBlock(2) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
@@ -1034,7 +1034,7 @@ Public Class Bi
             KitNumber = BitConverter.GetBytes(1)
             ' Bytes 16–17 carry BattuteDisponibili high byte first, and bytes 18–20 are always 00
             ' 00 01. VisualizzaCardMonouso reads back only bytes 16–17.
-            WriteBlock(2) = {Quantita(1), Quantita(0), KitNumber(2), KitNumber(1), KitNumber(0), 0, 0, 0}
+            WriteBlock(2) = New Byte() {Quantita(1), Quantita(0), KitNumber(2), KitNumber(1), KitNumber(0), 0, 0, 0}
             WriteBlock(3) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
             WriteBlock(4) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
             WriteBlock(5) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
@@ -1066,12 +1066,12 @@ Public Class Bi
                 BattuteDisponibili = BitConverter.GetBytes(1)
                 ' For profile 1, bytes 16–17 are always 00 01 and bytes 18–20 carry Battute high
                 ' byte first, the offsets VisualizzaCardPrepagata reads.
-                WriteBlock(2) = {BattuteDisponibili(1), BattuteDisponibili(0), ValoreSingolumalBattitura(2), ValoreSingolumalBattitura(1), ValoreSingolumalBattitura(0), 0, 0, 0}
+                WriteBlock(2) = New Byte() {BattuteDisponibili(1), BattuteDisponibili(0), ValoreSingolumalBattitura(2), ValoreSingolumalBattitura(1), ValoreSingolumalBattitura(0), 0, 0, 0}
             ElseIf card.CodiceProfilo = 6 Then
                 ValoreDecimale = Integer.Parse(card.Valore.ToString.Replace(",", "").Trim)
                 ValoreSingolumalBattitura = BitConverter.GetBytes(CInt(ValoreDecimale))
                 ' For profile 6 only bytes 18–20 are filled, with Valore.
-                WriteBlock(2) = {0, 0, ValoreSingolumalBattitura(2), ValoreSingolumalBattitura(1), ValoreSingolumalBattitura(0), 0, 0, 0}
+                WriteBlock(2) = New Byte() {0, 0, ValoreSingolumalBattitura(2), ValoreSingolumalBattitura(1), ValoreSingolumalBattitura(0), 0, 0, 0}
             End If
 
             WriteBlock(3) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
@@ -1122,7 +1122,7 @@ Public Class Bi
             ' Both debts are three bytes, high byte first, at offsets 16–18 and 19–21, as
             ' VisualizzaCardPostpagata reads them. Example: 1000 (0x3E8) is written 00 03 E8. Only
             ' the three low bytes of each value are sent.
-            WriteBlock(2) = {DebitoIniziale(2), DebitoIniziale(1), DebitoIniziale(0), DebitoMassimo(2), DebitoMassimo(1), DebitoMassimo(0), 0, 0}
+            WriteBlock(2) = New Byte() {DebitoIniziale(2), DebitoIniziale(1), DebitoIniziale(0), DebitoMassimo(2), DebitoMassimo(1), DebitoMassimo(0), 0, 0}
 
             WriteBlock(3) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
             WriteBlock(4) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}

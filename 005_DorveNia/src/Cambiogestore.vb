@@ -95,7 +95,7 @@ Public Class Cambiogestore
             If txtNuovo.Text.Length > 0 Then
                 ' IsNumeric accepts separators and signs, so "12,5", "12.5" and "-3" are rejected
                 ' here.
-                If CInt(txtNuovo.Text) > 4000000000 Or (txtNuovo.Text.Contains(",") Or txtNuovo.Text.Contains(".") Or txtNuovo.Text.Contains("-")) Then
+                If CLng(txtNuovo.Text) > 4000000000 Or (txtNuovo.Text.Contains(",") Or txtNuovo.Text.Contains(".") Or txtNuovo.Text.Contains("-")) Then
                     Dim messaggio As String = cult.GetString("nuovo_gestore_ko")
                     Dim titolo As String = cult.GetString("Attenzione")
                     MessageBox.Show(messaggio, titolo, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -145,7 +145,7 @@ Public Class Cambiogestore
                     Exit Sub
                 End If
                 ' Val yields 0 for an empty or non-numeric current code.
-                ScriviDati(CInt(Val(txtCodice.Text.Trim)), CInt(Val(txtNuovo.Text.Trim)))
+                ScriviDati(BitConverter.ToInt32(BitConverter.GetBytes(CLng(Val(txtCodice.Text.Trim))), 0), BitConverter.ToInt32(BitConverter.GetBytes(CLng(Val(txtNuovo.Text.Trim))), 0))
                 Exit Sub
             Else
                 Dim messaggio As String = cult.GetString("gestore_ko")

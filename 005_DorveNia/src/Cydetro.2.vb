@@ -38,7 +38,7 @@ Partial Public Class Cydetro
         If IsNothing(MyCydetro) Then
             MyCydetro = New device
             Gestore = CydetroGestore
-            MyCydetro.CodiceGestore = Gestore
+            MyCydetro.CodiceGestore = BitConverter.ToInt32(BitConverter.GetBytes(Gestore), 0)
             culture = lingua
         End If
 
@@ -82,7 +82,7 @@ Partial Public Class Cydetro
         ' CodiceGestore is applied again because the new object does not have it.
         MyCydetro = Nothing
         MyCydetro = New device
-        MyCydetro.CodiceGestore = Me.Gestore
+        MyCydetro.CodiceGestore = BitConverter.ToInt32(BitConverter.GetBytes(Me.Gestore), 0)
         SerialNumber = ""
         pctUsb.Image = My.Resources.Resources.USB24
         ' The callback may arrive off the UI thread, so ClearSettings is marshalled when needed.
@@ -221,7 +221,7 @@ Partial Public Class Cydetro
 
         caricacomboprefissi()
 
-        MyCydetro.CodiceGestore = Gestore
+        MyCydetro.CodiceGestore = BitConverter.ToInt32(BitConverter.GetBytes(Gestore), 0)
         tmrConnection.Enabled = True
         CommandQueue.Clear()
         CommandTosend = 0
@@ -416,7 +416,7 @@ Partial Public Class Cydetro
                     ProfiloSalvato.PrefissoAzzeramento = CType(myds.Tables(0).Rows(0)("PrefissoAzzeramento"), String)
                     ProfiloSalvato.NumeroRicarica = CType(myds.Tables(0).Rows(0)("NumeroRicarica"), String)
                     ' The key must match the column name in the file exactly as written.
-                    ProfiloSalvato.PrefissoRicarica = CType(myds.Tables(0).Rows(0)("PefissoRicarica"), String)
+                    ProfiloSalvato.PrefissoRicarica = CType(myds.Tables(0).Rows(0)("PrefissoRicarica"), String)
                     ProfiloSalvato.NumeroSottoscorta = CType(myds.Tables(0).Rows(0)("NumeroSottoscorta"), String)
                     ProfiloSalvato.PrefissoSottoscorta = CType(myds.Tables(0).Rows(0)("PrefissoSottoscorta"), String)
                     ProfiloSalvato.NumeroStatistiche = CType(myds.Tables(0).Rows(0)("NumeroStatistiche"), String)

@@ -154,7 +154,7 @@ Partial Public Class Cydetro
                                 If ((Operazione = Operation.Resetgestore) And (Not (Vecchio = -1))) Then
                                     arrayGestore = BitConverter.GetBytes(Vecchio)
                                 Else
-                                    arrayGestore = BitConverter.GetBytes(Main.Gestore)
+                                    arrayGestore = BitConverter.GetBytes(MyCydetro.CodiceGestore)
                                 End If
                                 For x = 0 To 3
                                     MyCommandToWrite(CodGest_position + 3 - x) = arrayGestore(x)
@@ -170,7 +170,7 @@ Partial Public Class Cydetro
                                 If ((Operazione = Operation.Resetgestore) And (Not (Nuovo = -1))) Then
                                     arrayGestore = BitConverter.GetBytes(Nuovo)
                                 Else
-                                    arrayGestore = BitConverter.GetBytes(Main.Gestore)
+                                    arrayGestore = BitConverter.GetBytes(MyCydetro.CodiceGestore)
                                 End If
                                 ' With four bytes, x = 0 lands at DataStart_position + 6 and x = 3
                                 ' at DataStart_position + 3. The new operator code therefore fills

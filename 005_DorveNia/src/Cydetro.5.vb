@@ -597,6 +597,7 @@ Partial Public Class Cydetro
             grpNumeriDeconto.Enabled = False
         Else
             grpNumeriDeconto.Enabled = chkAbilitaDeconto.Checked
+            grpNumeriDeconto.Visible = chkAbilitaDeconto.Checked
         End If
 
 
@@ -659,7 +660,7 @@ Partial Public Class Cydetro
             If IsNothing(cmbPrefissoRicarica.SelectedItem) Then
                 XMLUtil.Util.Myset("PrefissoRicarica", "")
             Else
-                XMLUtil.Util.Myset("Prefissoricarica", cmbPrefissoRicarica.SelectedItem.value)
+                XMLUtil.Util.Myset("PrefissoRicarica", cmbPrefissoRicarica.SelectedItem.value)
             End If
             XMLUtil.Util.Myset("ValoreRicarica", numValoreRicarica.Value.ToString)
 
@@ -720,7 +721,9 @@ Partial Public Class Cydetro
     Private Sub TimerConnessione_elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
         ' The timer is disabled first so that one elapsed event leads to a single read.
         TimerConnessione.Enabled = False
-        LeggiDati(True)
+        EseguiComando(Me, Declaration.Operation.ReadAll, True, False, -1, Nothing, -1, -1, "")
+        ' A panel holding a profile shows it again over what the device just reported.
+        If Not IsNothing(ProfiloSalvato) Then CaricaProfiloSalvato()
     End Sub
 
     Private Sub btnAnnullaProfilo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAnnullaProfilo.Click

@@ -225,6 +225,15 @@ Public Class fascejs
     End Sub
 
     Private Sub cmbOK_Click(sender As Object, e As EventArgs) Handles cmbOK.Click
+        ' Under Mono a cell edit ends before CellLeave (no EditingControl there), so the prices
+        ' are taken from the grid's rows here.
+        Dim righe As DataView = grdJsFascePrezzi.DataSource
+        For r As Integer = 0 To righe.Count - 1
+            tPrezzi.ListaPrezzi(r).PrezzoContanti = righe(r)(1)
+            tPrezzi.ListaPrezzi(r).PrezzoCashless = righe(r)(2)
+            tPrezzi.ListaPrezzi(r).PrezzoGruppo3 = righe(r)(3)
+            tPrezzi.ListaPrezzi(r).PrezzoGruppo4 = righe(r)(4)
+        Next
         CType(padre, Js).ListaPrezzi = tPrezzi
         CType(padre, Js).ListaPrezzi.NFasce = Val(txtNFasce.Text)
         CType(padre, Js).ListaPrezzi.Gruppo3Enabled = chkEnableGruppo3.Checked

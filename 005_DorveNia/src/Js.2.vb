@@ -53,14 +53,14 @@ Partial Public Class Js
         End If
     End Sub
 
-    Public Property Gestore As Integer
+    Public Property Gestore As Long
         Get
             Return _Gestore
         End Get
-        Set(value As Integer)
+        Set(value As Long)
             _Gestore = value
-            ' MyJs must exist before this is set, or the assignment throws NullReferenceException.
-            MyJs.Gestore = value
+            ' After an unplug MyJs is Nothing; connectionElapsed gives the new one this code.
+            If Not IsNothing(MyJs) Then MyJs.Gestore = value
 
         End Set
     End Property
@@ -183,6 +183,7 @@ Partial Public Class Js
             chkAbilitaCreazioneChiaviUtente.Checked = CBool(devconf.Configurazione.AbilitaBattesimoChiavi)
             chkJsVisualizzaPrezzi.Checked = devconf.Configurazione.VisualizzaPrezzi
             chkAbilitaValidatore.Checked = devconf.Configurazione.AbilitaValidatore
+            chkEnableBTUser.Checked = devconf.Configurazione.AbilitaBTUtenti
             txtJsCodice.Text = devconf.Configurazione.NomeDevice
             chkAbilitaCashSoloBorsellinoElettronico.Checked = devconf.Configurazione.AbilitaCashSoloPerCashless
             If (Not IsNothing(devconf.ListaPrezzi)) Then

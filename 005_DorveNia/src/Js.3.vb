@@ -207,7 +207,7 @@ Partial Public Class Js
   ''' The old and new operator codes go into one command, which is split into however many packets
   ''' GetComando returns.
   ''' </summary>
-  Private Sub AvviaCambioGestore(vecchioGestore As Integer, nuovoGestore As Integer)
+  Private Sub AvviaCambioGestore(vecchioGestore As Long, nuovoGestore As Long)
     Dim ComandoCG As New JsCambioGestore(vecchioGestore, nuovoGestore)
     Dim listaComandi As New List(Of Byte())
     listaComandi = ComandoCG.GetComando
@@ -603,6 +603,8 @@ Partial Public Class Js
     End If
     If CodaComandiUSB.Count > 0 Then
       InTrasmissioneDati(True)
+      ' Annulla may have emptied the queue before the progress was updated on the UI thread.
+      If CodaComandiUSB.Count = 0 Then InTrasmissioneDati(False)
       ScodaMessaggi()
     Else
       ' While WaitingForAsyncData is set the progress panel stays up and the write buttons stay

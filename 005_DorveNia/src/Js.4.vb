@@ -181,7 +181,7 @@ Partial Public Class Js
 
     End Sub
 
-    Public Sub CambiaGestore(ByVal VecchioGestore As Integer, ByVal NuovoGestore As Integer)
+    Public Sub CambiaGestore(ByVal VecchioGestore As Long, ByVal NuovoGestore As Long)
         ' The new operator id is stored before the change starts, so it is available while the
         ' change runs.
         NuovoGestoreRequest = NuovoGestore

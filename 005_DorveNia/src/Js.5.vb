@@ -539,6 +539,7 @@ Partial Public Class Js
 
     Private Sub cmdCambiaGestore_Click(sender As Object, e As EventArgs) Handles cmdCambiaGestore.Click
         Dim frm As New Cambiogestore(Me, "Js")
+        frm.culture = culture
         frm.ShowDialog()
     End Sub
 

@@ -103,9 +103,7 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
         If Not IsNothing(MyJs) Then
             TestoPasswrd = Newtonsoft.Json.JsonConvert.SerializeObject(MyJs, settings)
 
-            ' The save dialog appears only while a file name is held, so after cmdNuovo clears it
-            ' nothing is written.
-            If Me.FileNameopened.Trim.Length > 0 Then
+            ' The save dialog appears whether or not a file is already open.
                 Dim fd As SaveFileDialog = New SaveFileDialog
                 fd.Filter = "Js configuration file|*.jsc"
                 fd.Title = "Salva la configurazione su disco"
@@ -123,7 +121,6 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
                     lblFileName.Text = FileNameopened
 
                 End If
-            End If
 
         End If
 
@@ -172,7 +169,7 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
     '''   KeyManager Chiamata
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub LeggiChiave(ByVal CodiceGestoreChiave As Integer, ByVal token As Integer)
+    Public Sub LeggiChiave(ByVal CodiceGestoreChiave As Long, ByVal token As Integer)
 
         ' Reading passes no key and False, while ScriviChiave passes the key and True to the same
         ' class.
@@ -197,7 +194,7 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
     '''  KeyManager Chiamata
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub SetResetChiave(ByVal CodiceGestoreChiave As Integer, token As Integer, ByVal SerialeCard As UInt32, ByVal write As Boolean, ByVal enableFirstLevel As Boolean, IdLicenza As Integer)
+    Public Sub SetResetChiave(ByVal CodiceGestoreChiave As Long, token As Integer, ByVal SerialeCard As UInt32, ByVal write As Boolean, ByVal enableFirstLevel As Boolean, IdLicenza As Integer)
 
         Dim comando As New KeyCodeReset(CodiceGestoreChiave, token, SerialeCard, write, enableFirstLevel, IdLicenza)
         Dim ComandoBin As Byte()
@@ -221,7 +218,7 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
     '''  KeyManager Chiamata
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub ScriviChiave(ByVal CodiceGestoreChiave As Integer, ByVal Key As ITagGeneric, ByVal Token As Integer)
+    Public Sub ScriviChiave(ByVal CodiceGestoreChiave As Long, ByVal Key As ITagGeneric, ByVal Token As Integer)
 
         Dim comando As New JsKeyInfo(CodiceGestoreChiave, Token, Key, True)
         Dim ComandoBin As Byte()

@@ -52,10 +52,10 @@ Partial Public Class Js
     Private TimeoutTransfer As System.Timers.Timer
     Private TimeoutRetry As System.Timers.Timer
     Private WaitingForAsyncData As Boolean
-    Private _Gestore As Integer
-    Private NuovoGestoreRequest As Integer
+    Private _Gestore As Long
+    Private NuovoGestoreRequest As Long
     Public ActiveProfileCode As Integer
-    Private FileNameopened As String
+    Private FileNameopened As String = ""
     Friend WithEvents txtHwFwHead As System.Windows.Forms.TextBox
     Friend WithEvents lblSerialeHead As System.Windows.Forms.Label
     Friend WithEvents txtSerialeHead As System.Windows.Forms.TextBox
@@ -108,7 +108,7 @@ Partial Public Class Js
     ''' Queue(Of T) is not thread-safe. If it is used both from the UI thread and from timer or
     ''' async callbacks, every access has to be serialised.
     ''' </summary>
-    Public CodaComandiUSB As Queue(Of Byte())
+    Public CodaComandiUSB As New Queue(Of Byte())
 
     Private NewFwInfo As BoardServicesModel.Response.ControllaVersioneFwResponse
 #End Region

@@ -1,7 +1,7 @@
 Public Class JsCambioGestore
     Inherits JsUsbDataCommand
 
-    Sub New(ByVal VecchioCodiceGestore As Integer, ByVal NuovoCodiceGestore As Integer)
+    Sub New(ByVal VecchioCodiceGestore As Long, ByVal NuovoCodiceGestore As Long)
         Dim Frame(63) As Byte
 
         Code = JsUSBEnum.Command.CambioGestore

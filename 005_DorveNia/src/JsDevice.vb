@@ -3,7 +3,7 @@
 ''' </summary>
 Public Class JsDevice
 
-    Public Property Gestore As Integer
+    Public Property Gestore As Long
     Public Property Configurazione As JsUsbConfigurazione
     Public Property ListaPrezzi As TabellaPrezzi
     Public Property InfoGestore As JsInfoGestore

@@ -2,7 +2,7 @@ Imports Newtonsoft.Json
 Public Class JsInfoGestore
     Inherits JsUsbDataCommand
 
-    Private gestore As Integer
+    Private gestore As Long
     Public Property NomeGestore As String
     Public Property DescrizioneDA As String
     ''' <summary>
@@ -10,7 +10,7 @@ Public Class JsInfoGestore
     ''' them.
     ''' </summary>
     <JsonConstructor()>
-    Sub New(ByVal CodiceGestore As Integer)
+    Sub New(ByVal CodiceGestore As Long)
         gestore = CodiceGestore
         NomeGestore = ""
         DescrizioneDA = ""

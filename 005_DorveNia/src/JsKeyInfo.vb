@@ -1,7 +1,7 @@
 Public Class JsKeyInfo
     Inherits JsUsbDataCommand
 
-    Sub New(ByVal CodiceGestoreChiave As Integer, ByVal Token As Integer,
+    Sub New(ByVal CodiceGestoreChiave As Long, ByVal Token As Integer,
             ByVal Key As ITagGeneric, ByVal write As Boolean)
         Dim Frame(63) As Byte
 

@@ -1,7 +1,7 @@
 Public Class JsUSBGetInfo
     Inherits JsUsbDataCommand
 
-    Sub New(ByVal CodiceGestore As Integer)
+    Sub New(ByVal CodiceGestore As Long)
 
         Code = JsUSBEnum.Command.GetInfo
         Index = 1

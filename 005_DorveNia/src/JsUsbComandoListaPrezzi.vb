@@ -9,11 +9,11 @@ Public Class JsUsbComandoListaPrezzi
     Dim t As TabellaPrezzi
     Dim ListaComandi As List(Of JsUsbDataCommand)
     Dim Lettura As Boolean
-    Public Property CodiceGestore As Integer
+    Public Property CodiceGestore As Long
     Dim ci As Globalization.CultureInfo
     Dim DataFasce As DateTime
 
-    Public Sub New(ByVal Leggi As Boolean, ByVal ListaPrezzi As TabellaPrezzi, ByVal cInfo As Globalization.CultureInfo, ByVal ManagerCode As Integer, ByVal DataCreazioneFasce As DateTime)
+    Public Sub New(ByVal Leggi As Boolean, ByVal ListaPrezzi As TabellaPrezzi, ByVal cInfo As Globalization.CultureInfo, ByVal ManagerCode As Long, ByVal DataCreazioneFasce As DateTime)
         t = ListaPrezzi
         Lettura = Leggi
         ci = cInfo
@@ -78,6 +78,8 @@ Public Class JsUsbComandoListaPrezzi
             tmp = New JsUsbDataCommand
             For id As Integer = 0 To 3
                 If id = 0 Or id = 1 Or (id = 2 And t.Gruppo3Enabled) Or (id = 3 And t.Gruppo4Enabled) Then
+                    ' Group 4 without group 3 takes the place group 3 would have had.
+                    Dim g As Integer = IIf(id = 3 And Not t.Gruppo3Enabled, 2, id)
                     tmp.Index = 1
                     tmp.TotalTransmission = 1
                     tmp.Code = JsUSBEnum.Command.FascePrezzi
@@ -86,9 +88,9 @@ Public Class JsUsbComandoListaPrezzi
                         ' Entry offset is 12 + 4*(id*NFasce + j): group number, band, then a
                         ' 2-byte price. Group 2 (id 1) with 5 bands, band index 2, starts at 12 +
                         ' 4*7 = 40.
-                        CrcDataArray(4 * (id * t.NFasce + j) + 12) = id + 1
+                        CrcDataArray(4 * (g * t.NFasce + j) + 12) = id + 1
                         ' Bands are written zero-based, so band 1 is sent as 0.
-                        CrcDataArray(4 * (id * t.NFasce + j) + 12 + 1) = t.ListaPrezzi(j).Fascia - 1
+                        CrcDataArray(4 * (g * t.NFasce + j) + 12 + 1) = t.ListaPrezzi(j).Fascia - 1
                         Select Case id + 1
                             Case Is = 1
                                 ' Each price is converted with the culture and decimal count
@@ -101,7 +103,7 @@ Public Class JsUsbComandoListaPrezzi
                             Case Is = 4
                                 dataArray = utility.GetBytes(2, utility.ConvertValueInCent(t.ListaPrezzi(j).PrezzoGruppo4, ci, t.NDecimali), True)
                         End Select
-                        Array.Copy(dataArray, 0, CrcDataArray, 4 * (id * t.NFasce + j) + 12 + 2, 2)
+                        Array.Copy(dataArray, 0, CrcDataArray, 4 * (g * t.NFasce + j) + 12 + 2, 2)
                     Next
                 End If
             Next

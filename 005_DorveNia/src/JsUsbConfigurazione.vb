@@ -9,7 +9,7 @@ Public Class JsUsbConfigurazione
 
     Public Property TimeEpoch As Integer
     Public Property DataCreazione As DateTime
-    Public Property CodiceGestore As Integer
+    Public Property CodiceGestore As Long
     Public Property NomeDevice As String
     Public Property IdGruppoAzienda As Integer
     Public Property NDecimali As Integer

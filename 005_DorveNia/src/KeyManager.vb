@@ -31,7 +31,7 @@ Public Class KeyManager
     End Class
 
     Dim cultInfo As Globalization.CultureInfo
-    Dim Codicegestorechiave As Integer = 0
+    Dim Codicegestorechiave As Long = 0
     Public Property utenteJs As LoggedGestore = Nothing
     Public Property IdLicenza As Integer = 0
     Dim waitFor As waitingForCommand
@@ -148,7 +148,7 @@ Public Class KeyManager
                     Case JsEnum.ECodiceProfilo.UTENTE
                         txtStatoOperazione.Text = "Card/tag utente"
                         txtSeriale.Text = ConvertToPrintableHex(GetBytes(4, CUInt(MyCardInfo.Key.SerialeCard), False), 0, 4, False)
-                        txtCredito.Text = ConverCentInDecimal(CType(MyCardInfo.Key, TagOperatore).Valorechiave, CType(MyCardInfo.Key, TagOperatore).Decimali)
+                        txtCredito.Text = ConverCentInDecimal(CType(MyCardInfo.Key, TagOperatore).Valorechiave, CType(MyCardInfo.Key, TagOperatore).Decimali).ToString("F" & CType(MyCardInfo.Key, TagOperatore).Decimali)
                         txtJsGruppoChiave.Text = CType(MyCardInfo.Key, TagOperatore).GruppoChiave
                         txtTipoTag.Text = "UTENTE"
                         cmdCreaChiaveUtente.Enabled = False
@@ -490,13 +490,13 @@ Public Class KeyManager
             If txtCodiceGestoreChiave.Text.Length > 0 Then
                 ' IsNumeric accepts signs and separators such as "1,5" or "-3", so these are
                 ' rejected explicitly to allow only whole non-negative digits.
-                If CInt(txtCodiceGestoreChiave.Text) > 4000000000 Or txtCodiceGestoreChiave.Text.Contains(",") Or txtCodiceGestoreChiave.Text.Contains(".") Or txtCodiceGestoreChiave.Text.Contains("-") Then
+                If CLng(txtCodiceGestoreChiave.Text) > 4000000000 Or txtCodiceGestoreChiave.Text.Contains(",") Or txtCodiceGestoreChiave.Text.Contains(".") Or txtCodiceGestoreChiave.Text.Contains("-") Then
                     MessageBox.Show("Codice gestore non valido!" & vbNewLine & "Valori ammessi : numeri da 0 a 4.000.000.000", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     txtCodiceGestoreChiave.Text = ""
                     txtCodiceGestoreChiave.Focus()
                     txtCodiceGestoreChiave.SelectAll()
                     Codicegestorechiave = 0
-                Else : Codicegestorechiave = CInt(txtCodiceGestoreChiave.Text)
+                Else : Codicegestorechiave = CLng(txtCodiceGestoreChiave.Text)
                 End If
             Else : txtCodiceGestoreChiave.UseSystemPasswordChar = False
                 txtCodiceGestoreChiave.Text = "0"

@@ -26,6 +26,7 @@ Public Class Main
     Public cult As ResourceManager
     Public CydetroUSBDevice As UsbIoInterface2.HidConnection
     Public BiUSBDevice As UsbIoInterface2.HidConnection64
+    Public JsUSBDevice As UsbIoInterface2.JsHidConnection64
     ''' <summary>
     ''' These values must match the ones in CaricaDispositiviGestiti. The polling timers use these
     ''' fields, not the list.
@@ -34,6 +35,8 @@ Public Class Main
     Private Cydetro_PID = "04"  'VL_APPL
     Private Bi_VID = "1980"  'VL_APPL
     Private Bi_PID = "01"  'VL_APPL
+    Private Js_VID = "1981"  'IDs of the Js stand-in (the real ones are unknown)
+    Private Js_PID = "01"
     Public CalledByCard As Boolean = False
 
     Dim log As log4net.ILog
@@ -86,6 +89,12 @@ Public Class Main
         dispositivo.IDDevice = "Bi"
         dispositivo.VID = "1980"
         dispositivo.PID = "01"
+        Dispositivi.Add(dispositivo)
+        dispositivo = New DispositiviGestiti
+        dispositivo.Nome = "Js"
+        dispositivo.IDDevice = "Js"
+        dispositivo.VID = Js_VID
+        dispositivo.PID = Js_PID
         Dispositivi.Add(dispositivo)
     End Sub
     Private Sub Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -245,10 +254,10 @@ Public Class Main
         Dim trNode As TreeNode = trv.Nodes.Find("Cydetro", True)(0)
         For Each trovato As FileInfo In fileList
             XMLUtil.Util.xmlfilename() = Application.StartupPath & "\" & trovato.Name
-            ' The key format "Cydetro:" & Nome is what AttivaScheda splits on, so both must change
-            ' together. xmlfilename is shared state and must be set before each MYget. Two files
-            ' with the same Nome give two nodes with the same key, and both load the same file.
-            trNode.Nodes.Add("Cydetro:" & XMLUtil.Util.MYget("Nome"), XMLUtil.Util.MYget("Nome"), 9, 9)
+            ' The key format "Cydetro:" & file name is what AttivaScheda splits on, so both must change
+            ' together. xmlfilename is shared state and must be set before each MYget. The node shows
+            ' the Nome stored in the file.
+            trNode.Nodes.Add("Cydetro:" & Path.GetFileNameWithoutExtension(trovato.Name), XMLUtil.Util.MYget("Nome"), 9, 9)
         Next
     End Sub
     Public Sub trv_AfterSelect(sender As Object, e As System.Windows.Forms.TreeViewEventArgs) Handles trv.AfterSelect
@@ -296,10 +305,10 @@ Public Class Main
 
             Select Case Nodo.Name
                 Case Is = "Programmazione"
-                    ' Only at the root do the Cydetro and Bi timers poll. Js polling stays off.
+                    ' Only at the root do the Cydetro, Bi and Js timers poll.
                     tmrConnectionCydetro.Enabled = True
                     tmrConnectionBi.Enabled = True
-                    tmrConnectionJs.Enabled = False
+                    tmrConnectionJs.Enabled = True
                     Me.nascondiControlli("")
                     Me.ActivePanel = Nothing
                     Me.SubActivePanel = Nothing
@@ -333,6 +342,8 @@ Public Class Main
                     Me.CydetroUSBDevice = Nothing
                     tmrConnectionBi.Enabled = False
                     Me.BiUSBDevice = Nothing
+                    tmrConnectionJs.Enabled = False
+                    Me.JsUSBDevice = Nothing
                     Me.ActivePanel = Nothing
                     If Me.sp3.Panel2.Controls.Find("Js", True).Length > 0 Then
                         Me.ActivePanel = Me.sp3.Panel2.Controls.Find("Js", True)(0)
@@ -340,6 +351,8 @@ Public Class Main
                         CType(Me.ActivePanel, Js).culture = culture
                     Else
                         Me.ActivePanel = New Js(Me.Gestore, culture)
+                        CType(Me.ActivePanel, Js).Vid = Dispositivi.Find(Function(d) d.IDDevice = "Js").VID
+                        CType(Me.ActivePanel, Js).Pid = Dispositivi.Find(Function(d) d.IDDevice = "Js").PID
                         Me.ActivePanel.Dock = System.Windows.Forms.DockStyle.Fill
                         Me.ActivePanel.padre = Me
                         CType(Me.ActivePanel, Js).Gestore = Me.Gestore
@@ -609,10 +622,8 @@ Public Class Main
                     tmrConnectionBi.Enabled = False
                     Me.BiUSBDevice = Nothing
                     Dim tmpSplit As String()
-                    ' Profile nodes are keyed "Cydetro:" plus the Nome stored inside the file, so the
-                    ' file loaded below is named after that Nome, not after the file the node came
-                    ' from. For example, a profile with Nome "Bar1" gets the key "Cydetro:Bar1" and
-                    ' loads "Bar1.svdf". It resolves only when a file's name matches its own Nome.
+                    ' Profile nodes are keyed "Cydetro:" plus the name of the file they came from, so
+                    ' the file loaded below is that file: "Bar1.svdf" gets the key "Cydetro:Bar1".
                     ' A Nome containing ":" is cut at that colon. A key without ":" hides every
                     ' panel.
                     tmpSplit = Nodo.Name.Split(":")
@@ -650,6 +661,10 @@ Public Class Main
             ProfiloScelto.ValoreCUT = Dts.Tables(0).Rows(0).Item("ValoreCUT")
             ProfiloScelto.ValoreRicarica = Dts.Tables(0).Rows(0).Item("ValoreRicarica")
             ProfiloScelto.ValoreSottoscorta = Dts.Tables(0).Rows(0).Item("ValoreSottoscorta")
+            ProfiloScelto.PrefissoStatistiche = Dts.Tables(0).Rows(0).Item("PrefissoStatistiche")
+            ProfiloScelto.PrefissoRicarica = Dts.Tables(0).Rows(0).Item("PrefissoRicarica")
+            ProfiloScelto.PrefissoSottoscorta = Dts.Tables(0).Rows(0).Item("PrefissoSottoscorta")
+            ProfiloScelto.PrefissoAzzeramento = Dts.Tables(0).Rows(0).Item("PrefissoAzzeramento")
             'Resetta control
             Me.ActivePanel = Nothing
             ' A fresh Cydetro panel is built for each saved profile so that ProfiloSalvato is applied
@@ -660,9 +675,10 @@ Public Class Main
             Me.ActivePanel.padre = Me
             Me.ActivePanel.Vid = Cydetro_VID
             Me.ActivePanel.Pid = Cydetro_PID
+            Me.ActivePanel.Name = "Cydetro:" & ProfiloScelto.Nome
             Me.sp3.Panel2.Controls.Add(Me.ActivePanel)
             Me.pictureBox2.Visible = True
-            Me.nascondiControlli("Cydetro")
+            Me.nascondiControlli(Me.ActivePanel.Name)
         End If
     End Sub
     Public Sub AttivaSchedaCydetro()
@@ -1123,12 +1139,57 @@ Public Class Main
 
     End Sub
     Private Sub tmrConnectionJs_Tick(sender As System.Object, e As System.EventArgs) Handles tmrConnectionJs.Tick
+        If trv.SelectedNode.Name = "Programmazione" Then
+            tmrConnectionJs.Enabled = False
+            If IsNothing(JsUSBDevice) Then
+                JsUSBDevice = New UsbIoInterface2.JsHidConnection64
+            End If
+            If Not JsUSBDevice.isConnected Then
+                JsUSBDevice.connect("&H" & Js_VID, "&H" & Js_PID, New AsyncCallback(AddressOf JsconnectionElapsed), New AsyncCallback(AddressOf JsconnectionFailed), Nothing, New AsyncCallback(AddressOf JsdeviceDisconnected))
+            Else
+                Try
+                    Me.Invoke(New Action(Sub()
+                                             If trv.SelectedNode.Name = "Programmazione" Then
+                                                 tmrConnectionJs.Enabled = False
+                                                 SelezionaNodoProdotto("Js")
+                                             End If
+                                         End Sub))
+                Catch ex As Exception
+                End Try
+            End If
+            tmrConnectionJs.Enabled = True
+        End If
     End Sub
     Private Sub JsdeviceDisconnected(ByVal ar As System.IAsyncResult)
+        Try
+            Me.Invoke(New Action(Sub()
+                                     If trv.SelectedNode.Name = "Programmazione" Then
+                                         tmrConnectionJs.Enabled = True
+                                     End If
+                                 End Sub))
+        Catch ex As Exception
+        End Try
     End Sub
     Private Sub JsconnectionFailed(ByVal ar As System.IAsyncResult)
+        Try
+            Me.Invoke(New Action(Sub()
+                                     If trv.SelectedNode.Name = "Programmazione" Then
+                                         tmrConnectionJs.Enabled = True
+                                     End If
+                                 End Sub))
+        Catch ex As Exception
+        End Try
     End Sub
     Private Sub JsconnectionElapsed(ByVal ar As System.IAsyncResult)
+        Try
+            Me.Invoke(New Action(Sub()
+                                     If trv.SelectedNode.Name = "Programmazione" Then
+                                         tmrConnectionJs.Enabled = False
+                                         SelezionaNodoProdotto("Js")
+                                     End If
+                                 End Sub))
+        Catch ex As Exception
+        End Try
     End Sub
 #End Region
 End Class

@@ -121,6 +121,7 @@ Public Class Server
                     ' so readers of UtenteJsLogged find it there.
                     DataResponse.UtenteLoggato.NomeAzienda = DataResponse.NomeAzienda
                     DirectCast(ActionFor, Js).UtenteJsLogged = DataResponse
+                    Main.utente_js = DataResponse.UtenteLoggato
 
 
                     DirectCast(ActionFor, Js).ToolTipUtenteJs.SetToolTip(DirectCast(ActionFor, Js).imgUser, cult.GetString("toolTipUtenteJs_connesso"))
@@ -300,7 +301,7 @@ Public Class Server
                     Case "SMS"
                         ' New Version throws if VersioneFW is not a valid version string such as
                         ' "1.2.3".
-                        Dim verwidu As New Version(DirectCast(ActionFor, Cydetro).MyCydetro.VersioneFW)
+                        Dim verwidu As New Version(If(DirectCast(ActionFor, Cydetro).MyCydetro.VersioneFW = "", "0.0", DirectCast(ActionFor, Cydetro).MyCydetro.VersioneFW))
                         Main.utente.NumeroSMS = numero
                         Main.utente.PrefissoSMS = prefisso
                         ' Firmware at or above the minimum version gets the SMS number as its
@@ -317,7 +318,7 @@ Public Class Server
                 End Select
             Next
         Else
-            MessageBox.Show(cult.GetString("servizio_ok") & vbCrLf & cult.GetString("verificare_internet"), cult.GetString("Attenzione"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(cult.GetString("servizio_ko") & vbCrLf & cult.GetString("verificare_internet"), cult.GetString("Attenzione"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub
 

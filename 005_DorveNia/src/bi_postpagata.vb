@@ -70,9 +70,9 @@ Public Class bi_postpagata
             postpagata_txtdebitoIniziale.Text = MyCard.DebitoInizialeConsumazioni.ToString
             postpagata_txtMaxDebito.Text = MyCard.DebitoMassimoConsumazioni.ToString
 
-            ' Stored money values are divided by 1000 for display, e.g. 12500 shows as 12.5.
-            postpagata_txtValoreIniziale.Text = (MyCard.DebitoInizialeValore / 1000).ToString
-            postpagata_txtmaxValore.Text = (MyCard.DebitoMassimoValore / 1000).ToString
+            ' Stored money values are divided by 100 for display, e.g. 1250 shows as "12,50" in it-it.
+            postpagata_txtValoreIniziale.Text = (MyCard.DebitoInizialeValore / 100).ToString("00.00;;0")
+            postpagata_txtmaxValore.Text = (MyCard.DebitoMassimoValore / 100).ToString("00.00;;0")
             ' padre must be assigned before Load and before GetMyCard, both of which write to it.
             padre.ActiveProfileCode = MyCard.CodiceProfilo
         End If

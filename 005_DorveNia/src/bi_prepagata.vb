@@ -99,8 +99,8 @@ Public Class bi_prepagata
             'here update user card interface
             rdoPrepagataConsumazioni.Checked = Not MyCard.AValore
             prepagata_txtCredito.Text = MyCard.Battute.ToString()
-            ' The displayed value is Valore divided by 1000, so 12500 shows as 12.5.
-            prepagata_txtValore.Text = (MyCard.Valore / 1000).ToString()
+            ' The displayed value is Valore divided by 100, so 1250 shows as "12,50" in it-it.
+            prepagata_txtValore.Text = (MyCard.Valore / 100).ToString("00.00;;0")
             ' padre must be set before Load, or this line throws.
             padre.ActiveProfileCode = MyCard.CodiceProfilo
         End If

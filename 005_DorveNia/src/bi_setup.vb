@@ -77,9 +77,9 @@ Public Class bi_setup
 
             If MyCard.UsaValori Then
                 tglUsaValori.ToggleState = ToggleButton_control.ToggleButton.ToggleButtonState.ACTIVE
-                ' The stored value is divided by 1000 for display, e.g. ValoreBattuta 2500 gives
-                ' 2.5.
-                txtImportoConsumazione.Text = (MyCard.ValoreBattuta / 1000).ToString
+                ' The stored value is divided by 100 for display, e.g. ValoreBattuta 250 gives
+                ' "02,50" in it-it, two digits each side as the "00.00" mask expects (0 stays "0").
+                txtImportoConsumazione.Text = (MyCard.ValoreBattuta / 100).ToString("00.00;;0")
             Else
                 tglUsaValori.ToggleState = ToggleButton_control.ToggleButton.ToggleButtonState.INACTIVE
                 ' The comma matches the decimal separator of the default it-it culture.
@@ -271,15 +271,15 @@ Public Class bi_setup
         pnlParametri.Visible = (tglDeconto.ToggleState = ToggleButton_control.ToggleButton.ToggleButtonState.INACTIVE)
     End Sub
 
-    Private Sub tglTasto_ButtonStateChanged(sender As Object, e As ToggleButton_control.ToggleButton.ToggleButtonStateEventArgs)
+    Private Sub tglTasto_ButtonStateChanged(sender As Object, e As ToggleButton_control.ToggleButton.ToggleButtonStateEventArgs) Handles tglTasto.ButtonStateChanged
         lblTasto.Enabled = (tglTasto.ToggleState = ToggleButton_control.ToggleButton.ToggleButtonState.INACTIVE)
     End Sub
 
-    Private Sub tglPompa_ButtonStateChanged(sender As Object, e As ToggleButton_control.ToggleButton.ToggleButtonStateEventArgs)
+    Private Sub tglPompa_ButtonStateChanged(sender As Object, e As ToggleButton_control.ToggleButton.ToggleButtonStateEventArgs) Handles tglPompa.ButtonStateChanged
         lblPompa.Enabled = (tglPompa.ToggleState = ToggleButton_control.ToggleButton.ToggleButtonState.INACTIVE)
     End Sub
 
-    Private Sub tglSegnalePompa_ButtonStateChanged(sender As Object, e As ToggleButton_control.ToggleButton.ToggleButtonStateEventArgs)
+    Private Sub tglSegnalePompa_ButtonStateChanged(sender As Object, e As ToggleButton_control.ToggleButton.ToggleButtonStateEventArgs) Handles tglSegnalePompa.ButtonStateChanged
         lblSegnalePompa.Enabled = (tglSegnalePompa.ToggleState = ToggleButton_control.ToggleButton.ToggleButtonState.INACTIVE)
     End Sub
 

@@ -235,12 +235,10 @@ Public Class bi_update
             Dim TestNumBiFw As Integer
             ' A Bi version that does not parse as an integer is treated as no Bi connected.
             ' Command &H9 is offered only when a Bi is present and the flash holds firmware.
-            If Int32.TryParse(MyData.BiFwVersion, TestNumBiFw) Then
+            If Int32.TryParse(MyData.BiFwVersion.Replace(".", ""), TestNumBiFw) Then
                 lblBiFwVersionValue.Text = MyData.BiFwVersion
                 lblBiSerialValue.Text = MyData.BiSerial
-                If FwInFlash Then
-                    cmdComando9.Visible = True
-                End If
+                cmdComando9.Visible = FwInFlash
 
             Else
                 lblBiFwVersionValue.Text = ""

@@ -293,6 +293,9 @@ Public Class utility
 		dc.DataType = Type.GetType("System.String")
 		dc.ColumnName = "NumeroAzzeramento"
 		dt.Columns.Add(dc)
+		For Each nome As String In {"PrefissoStatistiche", "PrefissoRicarica", "PrefissoSottoscorta", "PrefissoAzzeramento"}
+			dt.Columns.Add(nome, Type.GetType("System.String"))
+		Next
 		ProfiliCydetro.Tables.Add(dt)
 		Dim myXML As New XMLUtil.Util
 		' The file name must be set before any MYget call below.
@@ -316,6 +319,9 @@ Public Class utility
 		dr("NumeroSottoscorta") = XMLUtil.Util.MYget("NumeroSottoscorta")
 		dr("ValoreSottoscorta") = Integer.Parse(XMLUtil.Util.MYget("ValoreSottoscorta"))
 		dr("NumeroAzzeramento") = XMLUtil.Util.MYget("NumeroAzzeramento")
+		For Each nome As String In {"PrefissoStatistiche", "PrefissoRicarica", "PrefissoSottoscorta", "PrefissoAzzeramento"}
+			dr(nome) = XMLUtil.Util.MYget(nome)
+		Next
 		' The set always holds exactly one row, with IDProfiloCydetro 0.
 		dt.Rows.Add(dr)
 		Return ProfiliCydetro

@@ -79,7 +79,7 @@ namespace HIDLibrary
             {
                 var f = writeFrame;
                 r[0] = 2;
-                card.Set("gestore", LE(f, 5, 4));
+                card.Set("gestore", (uint)LE(f, 5, 4));
                 card.Set("profilo", f[9]);
                 card.Set("settore", f[3]);
                 card.Set("pagina", f[4]);

@@ -1,6 +1,7 @@
 ' Stand-in for the ToggleButton control library (a separate control assembly that no registry
 ' serves): only the members bi_setup.Designer.vb and bi_setup.vb use. A click flips ToggleState;
-' ButtonStateChanged is raised just before the flip (bi_setup.vb's handlers read the old state).
+' each change of ToggleState (click or code) raises ButtonStateChanged just before it takes effect
+' (bi_setup.vb's handlers read the old state).
 ' ACTIVE = 1 (True), INACTIVE = 0 (False), as bi_setup.vb converts the state to Boolean.
 Imports System.Drawing
 Imports System.Windows.Forms
@@ -45,6 +46,7 @@ Namespace Global.ToggleButton_control
                 Return _state
             End Get
             Set(value As ToggleButtonState)
+                If value <> _state Then RaiseEvent ButtonStateChanged(Me, New ToggleButtonStateEventArgs())
                 _state = value
                 Invalidate()
             End Set
@@ -52,7 +54,6 @@ Namespace Global.ToggleButton_control
 
         Protected Overrides Sub OnClick(e As EventArgs)
             MyBase.OnClick(e)
-            RaiseEvent ButtonStateChanged(Me, New ToggleButtonStateEventArgs())
             ToggleState = If(_state = ToggleButtonState.ACTIVE, ToggleButtonState.INACTIVE, ToggleButtonState.ACTIVE)
         End Sub
 
