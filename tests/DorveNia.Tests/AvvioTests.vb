@@ -2,11 +2,12 @@
 ''' The start: the code check of Avvio (My.Forms.Avvio, shown as the program shows it) and the Main
 ''' window it opens, with its tree.
 ''' </summary>
+<Collection("UI")>
 Public Class AvvioTests
 
     Private Shared Function Conferma(avvio As DorveNia.Avvio, codice As String) As String
-        FinestreUI.Controllo(Of TextBox)(avvio, "txtGestore").Text = codice
-        Return FinestreUI.Messaggio(Sub() FinestreUI.Controllo(Of Button)(avvio, "cmdConferma").PerformClick())
+        C(Of TextBox)(avvio, "txtGestore").Text = codice
+        Return Messaggio(Sub() C(Of Button)(avvio, "cmdConferma").PerformClick())
     End Function
 
     Private Shared Function MainVisibile() As Main
@@ -15,9 +16,9 @@ Public Class AvvioTests
 
     <Fact>
     Public Sub CodiceOltreIlMassimoIntegerApreMainConIlSuoAlbero()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
-                Dim avvio = FinestreUI.MostraAvvio()
+                Dim avvio = MostraAvvio()
                 Assert.Null(Conferma(avvio, "3000000000"))
                 Dim mn = MainVisibile()
                 Assert.NotNull(mn)
@@ -26,7 +27,7 @@ Public Class AvvioTests
                 Dim testi As New ResourceManager("DorveNia." & mn.culture, GetType(Main).Assembly) With {.IgnoreCase = True}
                 Assert.Equal(testi.GetString("Main_title"), mn.Text)
 
-                Dim radice = FinestreUI.Controllo(Of TreeView)(mn, "trv").Nodes.Cast(Of TreeNode)().Single()
+                Dim radice = C(Of TreeView)(mn, "trv").Nodes.Cast(Of TreeNode)().Single()
                 Assert.Equal(testi.GetString("Soluzioni"), radice.Text)
                 Assert.Equal({"Cydetro", "Bi", "Js"}, radice.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Name))
                 Dim carte = radice.Nodes("Bi").Nodes.Cast(Of TreeNode)()
@@ -43,23 +44,23 @@ Public Class AvvioTests
 
     <Fact>
     Public Sub CodiceOltre4MiliardiMostraIlMessaggioDiAvvio()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
-                Dim avvio = FinestreUI.MostraAvvio()
+                Dim avvio = MostraAvvio()
                 Assert.Contains("4.000.000.000", Conferma(avvio, "4000000001"))
                 Assert.Null(MainVisibile())
                 Assert.True(avvio.Visible)
-                Assert.Equal("", FinestreUI.Controllo(Of TextBox)(avvio, "txtGestore").Text)
+                Assert.Equal("", C(Of TextBox)(avvio, "txtGestore").Text)
             End Sub)
     End Sub
 
     <Fact>
     Public Sub CodiceNonNumericoMostraIlMessaggioDiAvvio()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
-                Dim avvio = FinestreUI.MostraAvvio()
+                Dim avvio = MostraAvvio()
                 Dim messaggio = Conferma(avvio, "abc")
-                Dim testi As New ResourceManager("DorveNia." & FinestreUI.Controllo(Of ComboBox)(avvio, "cmbLingua").SelectedItem.value, GetType(Main).Assembly) With {.IgnoreCase = True}
+                Dim testi As New ResourceManager("DorveNia." & C(Of ComboBox)(avvio, "cmbLingua").SelectedItem.value, GetType(Main).Assembly) With {.IgnoreCase = True}
                 Assert.Equal(testi.GetString("solo_numeri"), messaggio)
                 Assert.Null(MainVisibile())
                 Assert.True(avvio.Visible)

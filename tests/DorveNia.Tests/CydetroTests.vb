@@ -1,40 +1,13 @@
-Imports System.Runtime.CompilerServices
-
 ''' <summary>
 ''' The Cydetro panel's jobs, driven through its buttons and dialogs, against the Cydetro stand-in of
-''' stubs/HIDLibrary (plugged with operator code 12345 from the state each test writes, unplugged at
-''' the end) and the SOAP stand-in ServerTests starts. The panel reads prefissi.xml from
-''' Application.StartupPath, the test host's folder: the fixture puts the shipped copy there.
+''' stubs/HIDLibrary (plugged with operator code 12345 from the state each test writes; Esegui
+''' unplugs it after each test) and the SOAP stand-in FinestreUI starts.
 ''' </summary>
+<Collection("UI")>
 Public Class CydetroTests
-    Implements IClassFixture(Of CydetroTests.Ambiente)
-
     Private Shared ReadOnly Privato As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Private Shared ReadOnly Usb As String = FileDiControllo()
     Private Shared ReadOnly Testi As New ResourceManager("DorveNia.it-it", GetType(Main).Assembly) With {.IgnoreCase = True}
-    Private Shared ReadOnly DatiSoap As String = CType(GetType(ServerTests).GetField("Servizi", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), SoapServer.StandInServer).DataFile
-
-    ''' <summary>Puts the shipped prefissi.xml in the host's folder once (parallel runs share it).</summary>
-    Public Class Ambiente
-        Public Sub New()
-            Try
-                File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "prefissi.xml"), Path.Combine(Application.StartupPath, "prefissi.xml"))
-            Catch ex As IOException
-            End Try
-        End Sub
-    End Class
-
-    Public Sub New(a As Ambiente)
-    End Sub
-
-    Private Shared Function FileDiControllo() As String
-        If Environment.GetEnvironmentVariable("DORVENIA_USB") Is Nothing Then
-            Environment.SetEnvironmentVariable("DORVENIA_USB", Path.Combine(Path.GetTempPath(), "cydtests-" & Guid.NewGuid().ToString("N"), "usb.txt"))
-        End If
-        Dim f = CStr(Assembly.Load("HIDLibrary").GetType("HIDLibrary.Control").GetField("FilePath").GetValue(Nothing))
-        Directory.CreateDirectory(Path.GetDirectoryName(f))
-        Return f
-    End Function
+    Private Shared ReadOnly Ok As String = Testi.GetString("operazione_ok")
 
     Private Shared Function FileStato() As String
         Return Path.Combine(Path.GetDirectoryName(Usb), "dorvenia-cydetro.state")
@@ -43,30 +16,6 @@ Public Class CydetroTests
     Private Shared Function Stato(chiave As String) As String
         Return File.ReadAllLines(FileStato()).Single(Function(r) r.StartsWith(chiave & "=")).Substring(chiave.Length + 1)
     End Function
-
-    Private Shared Sub Dispositivo(riga As String)
-        File.AppendAllText(Usb, riga & vbLf)
-        Pausa(400)
-    End Sub
-
-    Private Shared Sub Pausa(ms As Integer)
-        Dim fine = DateTime.Now.AddMilliseconds(ms)
-        While DateTime.Now < fine : Application.DoEvents() : Thread.Sleep(10) : End While
-    End Sub
-
-    Private Shared Sub Attendi(condizione As Func(Of Boolean), <CallerLineNumber> Optional riga As Integer = 0)
-        Dim fine = DateTime.Now.AddSeconds(30)
-        While Not condizione() AndAlso DateTime.Now < fine : Application.DoEvents() : Thread.Sleep(10) : End While
-        Assert.True(condizione(), "CydetroTests.vb:" & riga)
-    End Sub
-
-    Private Shared Function C(Of T As Control)(padre As Control, nome As String) As T
-        Return FinestreUI.Controllo(Of T)(padre, nome)
-    End Function
-
-    Private Shared Sub Clic(padre As Control, nome As String)
-        C(Of Button)(padre, nome).PerformClick()
-    End Sub
 
     Private Shared Function Prefisso(cy As Cydetro, combo As String) As String
         Return CStr(C(Of ComboBox)(cy, combo).SelectedItem.Value)
@@ -85,6 +34,7 @@ Public Class CydetroTests
         C(Of Label)(cy, "lblSerial").Text = ""
         If riattacca Then
             Dispositivo("unplug cydetro")
+            Attendi(Function() Not cy.USBDevice.isConnected())
             Dispositivo("plug cydetro")
         Else
             Clic(cy, "btnLeggi")
@@ -105,95 +55,39 @@ Public Class CydetroTests
         Return cy
     End Function
 
-    ''' <summary>Main after logging in with 12345, back on its root (a hidden Main follows devices too).</summary>
+    ''' <summary>Main after logging in with 12345, on its root, where it looks for devices.</summary>
     Private Shared Function ApriMain() As Main
-        Dim avvio = FinestreUI.MostraAvvio()
-        C(Of TextBox)(avvio, "txtGestore").Text = "12345"
-        Clic(avvio, "cmdConferma")
-        Dim mn = Application.OpenForms.OfType(Of Main)().Single(Function(f) f.Visible)
+        Dim mn = FinestreUI.ApriMain("12345")
         C(Of TreeView)(mn, "trv").SelectedNode = C(Of TreeView)(mn, "trv").Nodes("Programmazione")
         Return mn
     End Function
 
-    ''' <summary>
-    ''' While alive, answers every message box with Yes (keeping its text), every file dialog with
-    ''' NomeFile and the panel's own dialogs with Dialogo.
-    ''' </summary>
-    Private NotInheritable Class Risposte
-        Implements IDisposable
-        Public ReadOnly Testi As New List(Of String)
-        Public NomeFile As String
-        Public Dialogo As Action(Of Form)
-        Private ReadOnly Visti As New HashSet(Of Form)
-        Private WithEvents Orologio As New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
-
-        Private Sub Guarda() Handles Orologio.Tick
-            Dim aperte As Form()
-            Try
-                aperte = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso Not Visti.Contains(x)).ToArray()
-            Catch ex As InvalidOperationException
-                Return
-            End Try
-            For Each f In aperte
-                Visti.Add(f)
-                Select Case f.GetType().Name
-                    Case "MessageBoxForm"
-                        Testi.Add(CStr(f.GetType().GetField("msgbox_text", Privato).GetValue(f)))
-                        f.BeginInvoke(New Action(Sub() f.DialogResult = DialogResult.Yes))
-                    Case "DialogForm"
-                        Dim fd = f.GetType().GetField("owner", Privato).GetValue(f)
-                        CType(GetType(FileDialog).GetField("fileNameComboBox", Privato).GetValue(fd), ComboBox).Text = NomeFile
-                        CType(GetType(FileDialog).GetField("openSaveButton", Privato).GetValue(fd), Button).PerformClick()
-                    Case "Cambiogestore", "TelefonoSIM", "Server"
-                        Dialogo(f)
-                End Select
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Orologio.Dispose()
-        End Sub
-    End Class
-
-    ''' <summary>Unplugs the device, closes the panel's form and puts a hidden Main that followed the device back on its root.</summary>
-    Private Shared Sub Chiudi(cy As Cydetro)
-        Dispositivo("unplug cydetro")
-        cy.FindForm().Close()
-        For Each mn In Application.OpenForms.OfType(Of Main)().ToList()
-            C(Of TreeView)(mn, "trv").SelectedNode = C(Of TreeView)(mn, "trv").Nodes("Programmazione")
-        Next
-    End Sub
-
     <Fact>
     Public Sub MainApreIlCydetroCollegatoInUnPannelloLocalizzatoCheLoLeggeAncheConLeggi()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
                 File.WriteAllText(FileStato(), "macchina=321")
                 Using r As New Risposte()
                     Dim mn = ApriMain()
-                    Try
-                        Dispositivo("plug cydetro 12345")
-                        Attendi(Function() C(Of TreeView)(mn, "trv").SelectedNode.Name = "Cydetro" AndAlso TypeOf mn.ActivePanel Is Cydetro)
-                        Dim cy = CType(mn.ActivePanel, Cydetro)
-                        Assert.Equal({"1971", "04"}, {cy.Vid, cy.Pid})
-                        Attendi(Function() Letto(cy) AndAlso cy.DtsFileFw.Tables.Count > 0)
-                        Assert.Equal({Testi.GetString("Leggi"), Testi.GetString("Programma"), Testi.GetString("grpInfodevice")}, {C(Of Button)(cy, "btnLeggi").Text, C(Of Button)(cy, "btnConferma").Text, C(Of GroupBox)(cy, "grpInfodevice").Text})
-                        Dim prefissi As New Data.DataSet
-                        prefissi.ReadXml(Path.Combine(Application.StartupPath, "prefissi.xml"))
-                        Assert.Equal(prefissi.Tables(0).Rows.Cast(Of Data.DataRow)().Select(Function(p) CStr(p("prefisso"))), C(Of ComboBox)(cy, "cmbPrefissoRicarica").Items.Cast(Of Object)().Select(Function(i) CStr(i.Value)))
-                        Assert.Equal({"09.01.00", "WIDÙ EU", "0", "321"}, {C(Of Label)(cy, "lblFW").Text, C(Of Label)(cy, "lblModello").Text.Trim(), C(Of Label)(cy, "lbldeconto").Text, C(Of TextBox)(cy, "txtCodiceMacchina").Text})
-                        Rilegge(cy)
-                    Finally
-                        Dispositivo("unplug cydetro")
-                        mn.Close()
-                    End Try
+                    Dispositivo("plug cydetro 12345")
+                    Attendi(Function() C(Of TreeView)(mn, "trv").SelectedNode.Name = "Cydetro" AndAlso TypeOf mn.ActivePanel Is Cydetro)
+                    Dim cy = CType(mn.ActivePanel, Cydetro)
+                    Assert.Equal({"1971", "04"}, {cy.Vid, cy.Pid})
+                    Attendi(Function() Letto(cy) AndAlso cy.DtsFileFw.Tables.Count > 0)
+                    Assert.Equal({Testi.GetString("Leggi"), Testi.GetString("Programma"), Testi.GetString("grpInfodevice")}, {C(Of Button)(cy, "btnLeggi").Text, C(Of Button)(cy, "btnConferma").Text, C(Of GroupBox)(cy, "grpInfodevice").Text})
+                    Dim prefissi As New Data.DataSet
+                    prefissi.ReadXml(Path.Combine(Application.StartupPath, "prefissi.xml"))
+                    Assert.Equal(prefissi.Tables(0).Rows.Cast(Of Data.DataRow)().Select(Function(p) CStr(p("prefisso"))), C(Of ComboBox)(cy, "cmbPrefissoRicarica").Items.Cast(Of Object)().Select(Function(i) CStr(i.Value)))
+                    Assert.Equal({"09.01.00", "WIDÙ EU", "0", "321"}, {C(Of Label)(cy, "lblFW").Text, C(Of Label)(cy, "lblModello").Text.Trim(), C(Of Label)(cy, "lbldeconto").Text, C(Of TextBox)(cy, "txtCodiceMacchina").Text})
+                    Rilegge(cy)
+                    Assert.Empty(r.Testi)
                 End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub InClientIlCodiceMacchinaVieneControllatoEQuelloScrittoSiRileggeUgualeDopoAverStaccatoIlCydetro()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
                 Using r As New Risposte()
                     Dim cy = Pannello("versione=0A080500")
@@ -216,7 +110,7 @@ Public Class CydetroTests
                     Next
                     Scegli(cy, "cmbPrefissoSottoscorta", "+41")
                     Clic(cy, "btnConferma")
-                    Attendi(Function() r.Testi.Contains(Testi.GetString("operazione_ok")))
+                    Attendi(Function() r.Testi.Contains(Ok))
                     Assert.Equal("+41791112233", Stato("numero6"))
 
                     For Each campo In {"txtCodiceMacchina", "txtNumRicarica", "txtNumSottoscorta", "txtNumAzzeramento", "txtNumStatistiche"}
@@ -227,14 +121,13 @@ Public Class CydetroTests
                     Assert.Equal({7D, 5D, 10D, 30D}, {"numAntibump", "numValoreRicarica", "numValoreSottoscorta", "valCUT"}.Select(Function(n) C(Of NumericUpDown)(cy, n).Value))
                     Assert.Equal({"+39", "+41", "+39", "+39"}, {"cmbPrefissoRicarica", "cmbPrefissoSottoscorta", "cmbPrefissoAzzeramento", "cmbPrefissoStatistiche"}.Select(Function(n) Prefisso(cy, n)))
                     Assert.True({"chkAbilitaDeconto", "chkAbilitaStatistiche", "chkCUT"}.All(Function(n) C(Of CheckBox)(cy, n).Checked))
-                    Chiudi(cy)
                 End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub InServerDopoAccediScriveINumeriDelContoChiedeLaSimERegistraIlDispositivo()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
                 Using r As New Risposte()
                     r.Dialogo = Sub(f)
@@ -253,49 +146,48 @@ Public Class CydetroTests
                     Clic(cy, "cmdAccedi")
                     Assert.Equal("3201000010", Main.utente.NumeroRicarica10_Server)
                     Clic(cy, "btnConferma")
-                    Attendi(Function() r.Testi.Contains(Testi.GetString("operazione_ok")))
+                    Attendi(Function() r.Testi.Contains(Ok))
                     Assert.Equal({"+393201000000", "+393201000001", "+393201000010", "+393201000300"}, {Stato("numero0"), Stato("numero1"), Stato("numero3"), Stato("numero7")})
                     Assert.Equal(6, CInt(Stato("flag0")) And 6)
-                    Attendi(Function() File.Exists(DatiSoap) AndAlso File.ReadAllText(DatiSoap).Contains("<TelefonoSim>3351234567</TelefonoSim>"))
-                    Assert.Contains("Seriale=""1971001"" utente=""mrossi""", File.ReadAllText(DatiSoap))
-                    Chiudi(cy)
+                    Attendi(Function() File.Exists(Servizi.DataFile) AndAlso File.ReadAllText(Servizi.DataFile).Contains("<TelefonoSim>3351234567</TelefonoSim>"))
+                    Assert.Contains("Seriale=""1971001"" utente=""mrossi""", File.ReadAllText(Servizi.DataFile))
                 End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub IResetAzzeranoDecontoEContatoriERiportanoIlDispositivoAiValoriDiFabbrica()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
                 Using r As New Risposte()
                     Dim cy = Pannello(String.Join(vbLf, "deconto=40", "erogazioni=120", "azzeramenti=3", "antibump=7", "flag0=1", "numero1=+393331234567"))
                     Dim contatori = Function() {"lbldeconto", "lblErogazioni", "lblAzzeramenti"}.Select(Function(n) C(Of Label)(cy, n).Text).ToArray()
                     Assert.Equal({"40", "120", "3"}, contatori())
                     Clic(cy, "cmdAzzeraDeconto")
-                    Attendi(Function() r.Testi.Count = 1)
+                    Attendi(Function() r.Testi.Contains(Ok))
                     Rilegge(cy)
                     Assert.Equal({"0", "120", "4"}, contatori())
                     Clic(cy, "cmdAzzeraContatori")
-                    Attendi(Function() r.Testi.Count = 2)
+                    Attendi(Function() r.Testi.Where(Function(t) t = Ok).Count() = 2)
                     Rilegge(cy)
                     Assert.Equal({"0", "0", "0"}, contatori())
                     Assert.Equal({"7", "3331234567"}, {C(Of NumericUpDown)(cy, "numAntibump").Value.ToString(), C(Of TextBox)(cy, "txtNumRicarica").Text})
                     Clic(cy, "cmdHardReset")
                     Attendi(Function() r.Testi.Count = 4)
+                    Assert.Equal({Ok, Ok}, r.Testi.Take(2))
                     Assert.StartsWith(Testi.GetString("valori_fabbrica"), r.Testi(2))
-                    Assert.Contains(Testi.GetString("attendere_riavvio"), r.Testi(3))
+                    Assert.StartsWith(Ok & vbCrLf & Testi.GetString("attendere_riavvio"), r.Testi(3))
                     Rilegge(cy)
                     Assert.Equal({"3", ""}, {C(Of NumericUpDown)(cy, "numAntibump").Value.ToString(), Stato("numero1")})
                     Assert.False(C(Of CheckBox)(cy, "chkAbilitaDeconto").Checked)
-                    Assert.Equal(Testi.GetString("operazione_ok"), r.Testi(0))
-                    Chiudi(cy)
+                    Assert.Equal(4, r.Testi.Count)
                 End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub CambiatoIlCodiceGestoreIlDispositivoRifiutaIlVecchioERispondeAlNuovo()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
                 Using r As New Risposte()
                     r.Dialogo = Sub(f)
@@ -306,7 +198,7 @@ Public Class CydetroTests
                                 End Sub
                     Dim cy = Pannello("macchina=4242" & vbLf & "antibump=6")
                     Clic(cy, "cmdResetGestore")
-                    Attendi(Function() r.Testi.Contains(Testi.GetString("operazione_ok")))
+                    Attendi(Function() r.Testi.Contains(Ok))
                     Assert.Equal({"777", "4242", "6"}, {Stato("gestore"), Stato("macchina"), Stato("antibump")})
                     Clic(cy, "btnLeggi")
                     Attendi(Function() r.Testi.Contains(Testi.GetString("gestore_errato")))
@@ -314,35 +206,32 @@ Public Class CydetroTests
                     cy.Gestore = 777
                     Rilegge(cy, riattacca:=True)
                     Assert.Equal("4242", C(Of TextBox)(cy, "txtCodiceMacchina").Text)
-                    Chiudi(cy)
                 End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub IlFirmwareDalServerEDaFileSiFermaAllaDecifraturaConLaChiaveOscurata()
-        Dim cartella = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "firmware")
-        Directory.CreateDirectory(cartella)
-        File.WriteAllBytes(Path.Combine(cartella, "0A_FW090200.wfw"), New Byte(63) {})
+        Dim firmware = Path.Combine(Cartella, "firmware", "0A_FW090200.wfw")
+        Directory.CreateDirectory(Path.GetDirectoryName(firmware))
+        File.WriteAllBytes(firmware, New Byte(63) {})
         Dim wfw = Path.Combine(Path.GetDirectoryName(Usb), "aggiornamento.wfw")
         File.WriteAllBytes(wfw, New Byte(63) {})
         Try
-            FinestreUI.Esegui(
+            Esegui(
                 Sub()
                     Using r As New Risposte With {.NomeFile = wfw}
                         ' After the read the server's newer version is offered; Yes fetches it and stops at the key.
                         Dim cy = Pannello("")
                         Attendi(Function() r.Testi.Any(Function(t) t.StartsWith(Testi.GetString("diponibile_fw")) AndAlso t.Contains("( 09.02.00 )")))
-                        Pausa(1500)
-                        Assert.True(Letto(cy) AndAlso C(Of Button)(cy, "cmdAggiornaFW").Visible)
+                        Attendi(Function() Letto(cy) AndAlso C(Of Button)(cy, "cmdAggiornaFW").Visible AndAlso C(Of Button)(cy, "cmdAggiornaFW").Enabled)
                         Clic(cy, "cmdAggiornaFW")
                         Attendi(Function() r.Testi.Contains(Testi.GetString("fwfile_notvalid")))
-                        Assert.DoesNotContain(Testi.GetString("operazione_ok"), r.Testi)
-                        Chiudi(cy)
+                        Assert.DoesNotContain(Ok, r.Testi)
                     End Using
                 End Sub)
         Finally
-            File.Delete(Path.Combine(cartella, "0A_FW090200.wfw"))
+            File.Delete(firmware)
         End Try
     End Sub
 
@@ -351,13 +240,13 @@ Public Class CydetroTests
         Dim nome = "Prova" & Process.GetCurrentProcess().Id
         Dim esportato = Path.Combine(Path.GetDirectoryName(Usb), "esportato.svdf")
         File.Delete(esportato)
-        FinestreUI.Esegui(
-            Sub()
-                File.Delete(FileStato())
-                Using r As New Risposte With {.NomeFile = esportato}
-                    Dim mn = ApriMain()
-                    Dim albero = C(Of TreeView)(mn, "trv")
-                    Try
+        Try
+            Esegui(
+                Sub()
+                    File.Delete(FileStato())
+                    Using r As New Risposte With {.NomeFile = esportato}
+                        Dim mn = ApriMain()
+                        Dim albero = C(Of TreeView)(mn, "trv")
                         Dispositivo("plug cydetro 12345")
                         Attendi(Function() TypeOf mn.ActivePanel Is Cydetro AndAlso Letto(CType(mn.ActivePanel, Cydetro)))
                         Dim cy = CType(mn.ActivePanel, Cydetro)
@@ -398,18 +287,16 @@ Public Class CydetroTests
                         Scegli(cy, "cmbPrefissoRicarica", "+39")
                         Clic(cy, "cmdOpen")
                         Assert.Equal(salvato, valori(cy))
-                    Finally
-                        Dispositivo("unplug cydetro")
-                        File.Delete(Path.Combine(Application.StartupPath, nome & ".svdf"))
-                        mn.Close()
-                    End Try
-                End Using
-            End Sub)
+                    End Using
+                End Sub)
+        Finally
+            File.Delete(Path.Combine(Application.StartupPath, nome & ".svdf"))
+        End Try
     End Sub
 
     <Fact>
     Public Sub IlPacchetto9PortaCodiceMacchinaGestoreFlagEValori()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
                 Dim cy As New Cydetro(12345, "it-it")
                 cy.MyCydetro.Seriale = "1971001"
@@ -435,7 +322,7 @@ Public Class CydetroTests
 
     <Fact>
     Public Sub UnaRispostaValeSoloConByte1Uguale1EAckAltrimentiInterrompeConIlMotivo()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
                 Dim cy As New Cydetro(12345, "it-it")
                 Dim ricevi = Sub(b As Byte()) GetType(Cydetro).GetMethod("unsolicitedMessageReceived", Privato).Invoke(cy, {New UsbIoInterface2.HidConnection.asyncResult(b.Clone(), True, 0, 0)})

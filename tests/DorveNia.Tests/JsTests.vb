@@ -4,56 +4,28 @@ Imports Newtonsoft.Json.Linq
 ''' <summary>
 ''' The Js panel's jobs, driven through its buttons and dialogs, against the Js stand-in of
 ''' stubs/HIDLibrary (plugged with operator code 12345 through the control file the stand-in
-''' watches, unplugged at the end of each test) and the SOAP stand-in ServerTests starts.
+''' watches; Esegui unplugs it after each test) and the SOAP stand-in FinestreUI starts.
 ''' </summary>
+<Collection("UI")>
 Public Class JsTests
     Private Shared ReadOnly Privato As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Private Shared ReadOnly Usb As String = FileDiControllo()
+    Private Shared ReadOnly StatoJs As String = Path.Combine(Path.GetDirectoryName(Usb), "dorvenia-js.state")
 
-    ''' <summary>The HIDLibrary stand-in reads DORVENIA_USB once; the file it watches is its own.</summary>
-    Private Shared Function FileDiControllo() As String
-        If Environment.GetEnvironmentVariable("DORVENIA_USB") Is Nothing Then
-            Environment.SetEnvironmentVariable("DORVENIA_USB", Path.Combine(Path.GetTempPath(), "jstests-" & Guid.NewGuid().ToString("N"), "usb.txt"))
-        End If
-        Dim f = CStr(Assembly.Load("HIDLibrary").GetType("HIDLibrary.Control").GetField("FilePath").GetValue(Nothing))
-        Directory.CreateDirectory(Path.GetDirectoryName(f))
-        File.Delete(Path.Combine(Path.GetDirectoryName(f), "dorvenia-js.state"))
-        Return f
+    ''' <summary>The Js starts as a factory-new device.</summary>
+    Shared Sub New()
+        File.Delete(StatoJs)
+    End Sub
+
+    Private Shared Function Stato(chiave As String) As String
+        Return File.ReadAllLines(StatoJs).SingleOrDefault(Function(r) r.StartsWith(chiave & "="))
     End Function
-
-    Private Shared Sub Dispositivo(riga As String)
-        File.AppendAllText(Usb, riga & vbLf)
-        Pausa(500)
-    End Sub
-
-    Private Shared Function StatoJs(chiave As String) As String
-        Return File.ReadAllLines(Path.Combine(Path.GetDirectoryName(Usb), "dorvenia-js.state")).SingleOrDefault(Function(r) r.StartsWith(chiave & "="))
-    End Function
-
-    Private Shared Sub Pausa(ms As Integer)
-        Dim fine = DateTime.Now.AddMilliseconds(ms)
-        While DateTime.Now < fine : Application.DoEvents() : Thread.Sleep(10) : End While
-    End Sub
-
-    Private Shared Sub Attendi(condizione As Func(Of Boolean), <Runtime.CompilerServices.CallerLineNumber> Optional riga As Integer = 0)
-        Dim fine = DateTime.Now.AddSeconds(15)
-        While Not condizione() AndAlso DateTime.Now < fine : Application.DoEvents() : Thread.Sleep(10) : End While
-        Assert.True(condizione(), "JsTests.vb:" & riga)
-    End Sub
 
     Private Shared Function Testo(c As Control, nome As String) As String
-        Return FinestreUI.Controllo(Of Control)(c, nome).Text
+        Return FinestreUI.C(Of Control)(c, nome).Text
     End Function
 
     Private Shared Sub Scrivi(c As Control, nome As String, valore As String)
-        FinestreUI.Controllo(Of Control)(c, nome).Text = valore
-    End Sub
-
-    ''' <summary>Clicks the button once it can be clicked (the panel disables it during a transfer).</summary>
-    Private Shared Sub Clic(c As Control, nome As String)
-        Dim pulsante = FinestreUI.Controllo(Of Button)(c, nome)
-        Attendi(Function() pulsante.Enabled)
-        pulsante.PerformClick()
+        FinestreUI.C(Of Control)(c, nome).Text = valore
     End Sub
 
     ''' <summary>Runs azione on the first visible form of type T that opens after clic.</summary>
@@ -70,51 +42,6 @@ Public Class JsTests
         End Using
     End Sub
 
-    ''' <summary>
-    ''' While alive, answers every message box (the panel shows the device's ones from the USB read
-    ''' thread) with Risposta, keeping its text, and every file dialog with NomeFile.
-    ''' </summary>
-    Private NotInheritable Class Risponditore
-        Implements IDisposable
-        Public ReadOnly Testi As New List(Of String)
-        Public Risposta As DialogResult = DialogResult.Yes
-        Public NomeFile As String
-        Private ReadOnly Fatti As New HashSet(Of Form)
-        Private ReadOnly Orologio As New System.Windows.Forms.Timer With {.Interval = 50}
-
-        Public Sub New()
-            AddHandler Orologio.Tick, AddressOf Guarda
-            Orologio.Start()
-        End Sub
-
-        Private Sub Guarda(sender As Object, e As EventArgs)
-            Dim aperte As Form()
-            Try
-                aperte = Application.OpenForms.Cast(Of Form)().ToArray()
-            Catch ex As InvalidOperationException
-                Return
-            End Try
-            For Each f In aperte.Where(Function(x) x.Visible AndAlso Not Fatti.Contains(x))
-                Dim tipo = f.GetType()
-                If tipo.Name = "MessageBoxForm" Then
-                    Fatti.Add(f)
-                    Testi.Add(CStr(tipo.GetField("msgbox_text", Privato).GetValue(f)))
-                    Dim r = Risposta
-                    f.BeginInvoke(New Action(Sub() f.DialogResult = r))
-                ElseIf tipo.Name = "DialogForm" AndAlso NomeFile IsNot Nothing Then
-                    Fatti.Add(f)
-                    Dim fd = tipo.GetField("owner", Privato).GetValue(f)
-                    CType(GetType(FileDialog).GetField("fileNameComboBox", Privato).GetValue(fd), ComboBox).Text = NomeFile
-                    CType(GetType(FileDialog).GetField("openSaveButton", Privato).GetValue(fd), Button).PerformClick()
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Orologio.Dispose()
-        End Sub
-    End Class
-
     ''' <summary>A Js panel on a form, as Main builds it, once it has read the device's info.</summary>
     Private Shared Function Pannello(Optional culture As String = "it-it") As Js
         Dispositivo("plug js 12345")
@@ -126,35 +53,14 @@ Public Class JsTests
         Return js
     End Function
 
-    Private Shared Sub Chiudi(js As Js)
-        Stacca()
-        js.FindForm().Close()
-    End Sub
-
-    ''' <summary>
-    ''' Unplugs the Js. A hidden Main polls at its root too and may have jumped to the Js node
-    ''' meanwhile: it goes back to the root, where the other tests expect it.
-    ''' </summary>
-    Private Shared Sub Stacca()
-        Dispositivo("unplug js")
-        For Each mn In Application.OpenForms.OfType(Of Main)()
-            Dim albero = FinestreUI.Controllo(Of TreeView)(mn, "trv")
-            If albero.SelectedNode.Name = "Js" Then albero.SelectedNode = albero.Nodes(0)
-        Next
-    End Sub
-
     <Fact>
     Public Sub MainSelezionaIlJsCollegatoEIlPannelloLocalizzatoNeLeggeLeInfo()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
                 Dispositivo("plug js 12345")
-                Dim r As New Risponditore()
-                Dim avvio = FinestreUI.MostraAvvio()
-                Scrivi(avvio, "txtGestore", "12345")
-                Clic(avvio, "cmdConferma")
-                Dim mn = Application.OpenForms.OfType(Of Main)().Single(Function(f) f.Visible)
-                Dim albero = FinestreUI.Controllo(Of TreeView)(mn, "trv")
-                Try
+                Using r As New Risposte()
+                    Dim mn = ApriMain("12345")
+                    Dim albero = C(Of TreeView)(mn, "trv")
                     albero.SelectedNode = albero.Nodes(0)   ' the root "Soluzioni", where Main looks for devices
                     Attendi(Function() albero.SelectedNode.Name = "Js")
                     Dim js = CType(mn.ActivePanel, Js)
@@ -169,46 +75,43 @@ Public Class JsTests
                     Clic(js, "cmdLeggiInfo")
                     Attendi(Function() Testo(js, "txtSeriale") = "1981000000000001" AndAlso Not js.Programming)
                     Assert.Equal({"01.02.00 - 01.00.00", "1981000000000002", "01.01.00 - 01.00.00"}, {Testo(js, "txtHwFwVersion"), Testo(js, "txtSerialeHead"), Testo(js, "txtHwFwHead")})
-                Finally
-                    mn.Close()
-                    Stacca()
-                    r.Dispose()
-                End Try
+                End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub ConAccessoLeggiInfoControllaIlFirmwareEProgrammaMandaLaConfigurazioneAlCloud()
-        ' The SOAP stand-in of ServerTests; the firmware check passes through a listener that keeps it.
-        Dim servizi = CType(GetType(ServerTests).GetField("Servizi", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), SoapServer.StandInServer)
-        Dim impostazioni = CType(GetType(Main).Assembly.GetType("DorveNia.My.MySettings").GetProperty("Default", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), System.Configuration.ApplicationSettingsBase)
+        ' The SOAP stand-in; the firmware check passes through a listener that keeps it.
+        Dim impostazioni = FinestreUI.Impostazioni()
         Dim soap = New Uri(CStr(impostazioni("DorveNia_boardsync_sync"))).GetLeftPart(UriPartial.Authority)
         Dim richieste As New System.Collections.Concurrent.ConcurrentQueue(Of String)
         Dim ascolto As New HttpListener
-        ascolto.Prefixes.Add("http://127.0.0.1:18774/")
+        Dim proxy = "http://127.0.0.1:" & PortaLibera() & "/"
+        ascolto.Prefixes.Add(proxy)
         ascolto.Start()
-        ThreadPool.QueueUserWorkItem(Sub()
-                                         While ascolto.IsListening
-                                             Try
-                                                 Dim c = ascolto.GetContext()
-                                                 Dim corpo = New StreamReader(c.Request.InputStream).ReadToEnd()
-                                                 richieste.Enqueue(corpo)
-                                                 Using wc As New WebClient
-                                                     wc.Headers("SOAPAction") = c.Request.Headers("SOAPAction")
-                                                     wc.Headers("Content-Type") = c.Request.ContentType
-                                                     Dim r = wc.UploadData(soap & c.Request.RawUrl, Text.Encoding.UTF8.GetBytes(corpo))
-                                                     c.Response.OutputStream.Write(r, 0, r.Length)
-                                                 End Using
-                                                 c.Response.Close()
-                                             Catch ex As Exception
-                                             End Try
-                                         End While
-                                     End Sub)
-        impostazioni("DorveNia_boardsync_sync") = "http://127.0.0.1:18774/boardsync/sync.asmx"
+        Dim filo As New Thread(Sub()
+                                   While ascolto.IsListening
+                                       Try
+                                           Dim c = ascolto.GetContext()
+                                           Dim corpo = New StreamReader(c.Request.InputStream).ReadToEnd()
+                                           richieste.Enqueue(corpo)
+                                           Using wc As New WebClient
+                                               wc.Headers("SOAPAction") = c.Request.Headers("SOAPAction")
+                                               wc.Headers("Content-Type") = c.Request.ContentType
+                                               Dim r = wc.UploadData(soap & c.Request.RawUrl, Text.Encoding.UTF8.GetBytes(corpo))
+                                               c.Response.OutputStream.Write(r, 0, r.Length)
+                                           End Using
+                                           c.Response.Close()
+                                       Catch ex As Exception
+                                       End Try
+                                   End While
+                               End Sub) With {.IsBackground = True}
+        filo.Start()
+        impostazioni("DorveNia_boardsync_sync") = proxy & "boardsync/sync.asmx"
         Try
-            FinestreUI.Esegui(
+            Esegui(
                 Sub()
-                    Using r As New Risponditore()
+                    Using r As New Risposte()
                         Dim js = Pannello()
                         SulDialogo(Of Server)(Sub() Clic(js, "cmdAccediJs"),
                                               Sub(dlg)
@@ -224,8 +127,8 @@ Public Class JsTests
                         Clic(js, "btnConferma")
                         Attendi(Function() r.Testi.Contains("Programmazione completata con successo!"))
                         Assert.DoesNotContain(r.Testi, Function(m) m.StartsWith("Non hai effettuato"))
-                        Attendi(Function() File.Exists(servizi.DataFile) AndAlso File.ReadAllText(servizi.DataFile).Contains("Bar stazione"))
-                        Dim salvata = XDocument.Load(servizi.DataFile).Root.Elements("configurazioneJs").Last()
+                        Attendi(Function() File.Exists(Servizi.DataFile) AndAlso File.ReadAllText(Servizi.DataFile).Contains("Bar stazione"))
+                        Dim salvata = XDocument.Load(Servizi.DataFile).Root.Elements("configurazioneJs").Last()
                         Assert.Equal({"1981000000000001", "3f6b2c1e-8a4d-4e21-9b7a-0c5d2e4f6a81"}, {salvata.Attribute("seriale").Value, salvata.Attribute("utente").Value})
                         Assert.Equal(12345, CInt(JObject.Parse(salvata.Value)("Device")("Configurazione")("CodiceGestore")))
                         ' Leggi info: device and operator info, then the firmware check with the user's name.
@@ -235,8 +138,7 @@ Public Class JsTests
                         Attendi(Function() Testo(js, "txtDescrizioneDA").Trim() = "Bar stazione")
                         Assert.Equal("Bar Centrale Ro", Testo(js, "txtNomeGestore"))
                         Attendi(Function() richieste.Any(Function(q) q.Contains("<CheckLatestFw ") AndAlso q.Contains("<UserName>mrossi</UserName>") AndAlso q.Contains("<Seriale>1981000000000001</Seriale>")))
-                        Chiudi(js)
-                    End Using
+                        End Using
                 End Sub)
         Finally
             impostazioni("DorveNia_boardsync_sync") = soap & "/boardsync/sync.asmx"
@@ -246,16 +148,16 @@ Public Class JsTests
 
     <Fact>
     Public Sub FasceEProgrammaSenzaAccessoSiRileggonoUgualiDopoAverStaccatoIlJs()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
-                Using r As New Risponditore()
+                Using r As New Risposte()
                     Dim js = Pannello()
                     ' Valori Fasce: 20 bands, group 4 without group 3; a price over the limit is held to it.
                     SulDialogo(Of fascejs)(Sub() Clic(js, "cmdModificaFasce"),
                                            Sub(dlg)
                                                Scrivi(dlg, "txtNFasce", "20")
-                                               FinestreUI.Controllo(Of CheckBox)(dlg, "chkEnableGruppo4").Checked = True
-                                               Dim griglia = FinestreUI.Controllo(Of DataGridView)(dlg, "grdJsFascePrezzi")
+                                               C(Of CheckBox)(dlg, "chkEnableGruppo4").Checked = True
+                                               Dim griglia = C(Of DataGridView)(dlg, "grdJsFascePrezzi")
                                                griglia(1, 0).Value = 1.5D : griglia(2, 0).Value = 1.2D : griglia(4, 0).Value = 0.9D : griglia(1, 19).Value = 2.5D
                                                griglia.CurrentCell = griglia(2, 1)
                                                griglia.BeginEdit(True)
@@ -270,10 +172,10 @@ Public Class JsTests
                     Scrivi(js, "txtJsMonetaBase", "7")
                     Scrivi(js, "txtTimeOutScelta", "25")
                     Scrivi(js, "txtMaxValueTag", "15,00")
-                    FinestreUI.Controllo(Of CheckBox)(js, "chkEnableBTUser").Checked = False
+                    C(Of CheckBox)(js, "chkEnableBTUser").Checked = False
 
                     ' Not logged in: the code's own Yes/No warning; No sends nothing.
-                    Dim fasce = StatoJs("fasce")
+                    Dim fasce = Stato("fasce")
                     r.Risposta = DialogResult.No
                     Clic(js, "btnConferma")
                     Pausa(300)
@@ -282,7 +184,7 @@ Public Class JsTests
                     r.Risposta = DialogResult.Yes
                     Clic(js, "btnConferma")
                     Attendi(Function() r.Testi.Contains("Programmazione completata con successo!"))
-                    Assert.NotEqual(fasce, StatoJs("fasce"))
+                    Assert.NotEqual(fasce, Stato("fasce"))
 
                     ' Unplugged, the panel takes the operator code Main gives it; plugged again, it reads back.
                     Dispositivo("unplug js")
@@ -296,20 +198,19 @@ Public Class JsTests
                     Attendi(Function() r.Testi.Contains("Ricezione dati completata!"))
                     Assert.Equal({"BAR01", "7", "25", "20"}, {Testo(js, "txtJsCodice").Trim(), Testo(js, "txtJsMonetaBase"), Testo(js, "txtTimeOutScelta"), Testo(js, "txtNFasce")})
                     Assert.Equal(15D, CDec(Testo(js, "txtMaxValueTag")))
-                    Assert.False(FinestreUI.Controllo(Of CheckBox)(js, "chkEnableBTUser").Checked)
+                    Assert.False(C(Of CheckBox)(js, "chkEnableBTUser").Checked)
                     Dim p = js.ListaPrezzi
                     Assert.True(p.Gruppo4Enabled)
                     Assert.Equal({1.5, 1.2, 0.9, 655.0, 2.5}, {p.ListaPrezzi(0).PrezzoContanti, p.ListaPrezzi(0).PrezzoCashless, p.ListaPrezzi(0).PrezzoGruppo4, p.ListaPrezzi(1).PrezzoCashless, p.ListaPrezzi(19).PrezzoContanti})
-                    Chiudi(js)
                 End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub CambiaCodiceGestoreOltreIlMassimoIntegerEIlJsRispondeAlNuovo()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
-                Using r As New Risponditore()
+                Using r As New Risposte()
                     Dim js = Pannello()
                     SulDialogo(Of Cambiogestore)(Sub() Clic(js, "cmdCambiaGestore"),
                                                  Sub(dlg)
@@ -329,18 +230,17 @@ Public Class JsTests
                     Clic(js, "cmdLeggiInfo")
                     Attendi(Function() r.Testi.Contains("Codice gestore errato!") AndAlso Not js.Programming)
                     Assert.Equal("", Testo(js, "txtSeriale"))
-                    Chiudi(js)
                 End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub FileJscNuovoSalvaApriESalvaConNome()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
                 Dim cartella = Path.Combine(Path.GetTempPath(), "jsc-" & Guid.NewGuid().ToString("N"))
                 Directory.CreateDirectory(cartella)
-                Using r As New Risponditore With {.NomeFile = Path.Combine(cartella, "a.jsc")}
+                Using r As New Risposte With {.NomeFile = Path.Combine(cartella, "a.jsc")}
                     Dim js = Pannello()
                     Clic(js, "cmdNuovo")
                     Scrivi(js, "txtJsCodice", "FILE01")
@@ -369,16 +269,15 @@ Public Class JsTests
                     Next
                     Assert.Equal(a("Configurazione").ToString(), b("Configurazione").ToString())
                     Assert.Equal(a("ListaPrezzi").ToString(), b("ListaPrezzi").ToString())
-                    Chiudi(js)
                 End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub ChiaviTagLeggeImpostaCreditoResettaERifiutaIlTagSenzaLicenza()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
-                Using r As New Risponditore()
+                Using r As New Risposte()
                     Dim js = Pannello("en-us")
                     Dim cartella = Path.Combine(Path.GetTempPath(), "tag-" & Guid.NewGuid().ToString("N"))
                     Directory.CreateDirectory(cartella)
@@ -400,12 +299,11 @@ Public Class JsTests
                             Scrivi(km, "txtJsGruppoChiave", "3")
                             Scrivi(km, "txtCredito", "12,50")
                             Clic(km, "cmdImpostaCreditoChiave")
-                            Pausa(300)
+                            Attendi(Function() File.ReadAllText(Path.Combine(cartella, "nuovo.txt")).Contains("credito=1250"))
                             Scrivi(km, "txtCredito", "")
                             Clic(km, "cmdLeggiChiave")
                             Attendi(Function() Testo(km, "txtCredito") = "12,50")
                             Assert.Equal("3", Testo(km, "txtJsGruppoChiave"))
-                            Assert.Contains("credito=1250", File.ReadAllText(Path.Combine(cartella, "nuovo.txt")))
                             Clic(km, "cmdResetChiave")
                             Attendi(Function() stato(km) = "Operazione eseguita")
                             Clic(km, "cmdLeggiChiave")
@@ -415,33 +313,30 @@ Public Class JsTests
                             Clic(km, "cmdLeggiChiave")
                             Attendi(Function() stato(km).StartsWith("Chiave/Tag non utilizzabile"))
                             Assert.Equal("78563412", Testo(km, "txtSeriale"))
-                            Assert.False(FinestreUI.Controllo(Of Button)(km, "cmdCreaChiaveUtente").Enabled)
+                            Assert.False(C(Of Button)(km, "cmdCreaChiaveUtente").Enabled)
                             km.Close()
                         End Sub)
                     Dispositivo("tag none")
-                    Chiudi(js)
                 End Using
             End Sub)
     End Sub
 
     <Fact>
     Public Sub AnnullaFermaLaProgrammazioneInCorso()
-        FinestreUI.Esegui(
+        Esegui(
             Sub()
-                Using r As New Risponditore()
+                Using r As New Risposte()
                     Dim js = Pannello()
                     js.ListaPrezzi = New TabellaPrezzi(150, 2, True, True)
                     Scrivi(js, "txtNFasce", "150")
-                    Dim fasce = StatoJs("fasce")
+                    Dim fasce = Stato("fasce")
                     Clic(js, "btnConferma")
                     Dim totale = js.CodaComandiUSB.Count
                     Attendi(Function() js.CodaComandiUSB.Count < totale - 5)
                     Clic(js, "btnAnnulla")
-                    Pausa(500)
-                    Assert.Equal({0, 0, 0}, {js.CodaComandiUSB.Count, CInt(js.Programming), CInt(FinestreUI.Controllo(Of Panel)(js, "pnlAlertProgramming").Visible)})
+                    Attendi(Function() js.CodaComandiUSB.Count = 0 AndAlso Not js.Programming AndAlso Not C(Of Panel)(js, "pnlAlertProgramming").Visible)
                     Assert.DoesNotContain("Programmazione completata con successo!", r.Testi)
-                    Assert.Equal(fasce, StatoJs("fasce"))
-                    Chiudi(js)
+                    Assert.Equal(fasce, Stato("fasce"))
                 End Using
             End Sub)
     End Sub
@@ -464,8 +359,8 @@ Public Class JsTests
         Assert.Equal({&HB2, &HD0, &H5E, 0}, New JsUSBGetInfo(3000000000L).GetComando().Single().Skip(10).Take(4).Select(Function(b) CInt(b)))
 
         ' A reply's code is its command's plus 112.
-        For Each c In GetType(JsUSBEnum.Command).GetFields().Where(Function(f) GetType(JsUSBEnum.CommandResponse).GetField(f.Name) IsNot Nothing)
-            Assert.Equal(CInt(c.GetValue(Nothing)) + 112, CInt(GetType(JsUSBEnum.CommandResponse).GetField(c.Name).GetValue(Nothing)))
+        For Each campo In GetType(JsUSBEnum.Command).GetFields().Where(Function(f) GetType(JsUSBEnum.CommandResponse).GetField(f.Name) IsNot Nothing)
+            Assert.Equal(CInt(campo.GetValue(Nothing)) + 112, CInt(GetType(JsUSBEnum.CommandResponse).GetField(campo.Name).GetValue(Nothing)))
         Next
 
         ' Price table: code, 0, date, then per group and band: type, band - 1, cents (BE); group 4
