@@ -42,7 +42,7 @@ namespace HIDLibrary
         private static void Poll()
         {
             string text;
-            try { text = File.Exists(FilePath) ? File.ReadAllText(FilePath) : ""; } catch (IOException) { return; }
+            try { if (!File.Exists(FilePath)) text = ""; else using (var r = new StreamReader(new FileStream(FilePath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite | FileShare.Delete))) text = r.ReadToEnd(); } catch (IOException) { return; }
             text = text.Substring(0, text.LastIndexOf('\n') + 1);
             string news = text.StartsWith(done) ? text.Substring(done.Length) : text;
             done = text;

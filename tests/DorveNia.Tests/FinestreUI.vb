@@ -48,9 +48,9 @@ Public Module FinestreUI
     ''' <summary>
     ''' Starts the SOAP stand-in (accounts.xml and firmware/ beside the tests) and gives the
     ''' program's settings the service URLs of the tests' own config file (app.config): Mono's
-    ''' settings provider reads only the entry assembly's config. When another run of these tests holds that port,
-    ''' a free one is used. The panels read prefissi.xml from Application.StartupPath, the test host's
-    ''' folder: the shipped copy is put there.
+    ''' settings provider reads only the entry assembly's config. When another run of these tests
+    ''' holds that port, a free one is used. The panels read prefissi.xml from
+    ''' Application.StartupPath, the test host's folder: the shipped copy is put there.
     ''' </summary>
     Private Function AvviaServizi() As SoapServer.StandInServer
         Try
@@ -161,7 +161,7 @@ Public Module FinestreUI
     ''' </summary>
     Private Sub Riordina()
         For Each d In Collegati()
-            File.AppendAllText(Usb, "unplug " & d & vbLf & If(d = "js", "tag none" & vbLf & "reader on" & vbLf, ""))
+            File.AppendAllText(Usb, "unplug " & d & vbLf & If(d = "js", "tag none" & vbLf, ""))
         Next
         Attendi(Function() Collegati().Length = 0)
         Pausa(300)
@@ -190,8 +190,8 @@ Public Module FinestreUI
     End Sub
 
     ''' <summary>Waits, pumping, until condizione holds (fails with the caller's line otherwise).</summary>
-    Public Sub Attendi(condizione As Func(Of Boolean), Optional secondi As Integer = 30, <CallerFilePath> Optional file As String = "", <CallerLineNumber> Optional riga As Integer = 0)
-        Dim fine = DateTime.Now.AddSeconds(secondi)
+    Public Sub Attendi(condizione As Func(Of Boolean), <CallerFilePath> Optional file As String = "", <CallerLineNumber> Optional riga As Integer = 0)
+        Dim fine = DateTime.Now.AddSeconds(30)
         While Not condizione() AndAlso DateTime.Now < fine : Application.DoEvents() : Thread.Sleep(10) : End While
         Assert.True(condizione(), Path.GetFileName(file) & ":" & riga)
     End Sub

@@ -316,7 +316,6 @@ Public Class JsTests
                             Assert.False(C(Of Button)(km, "cmdCreaChiaveUtente").Enabled)
                             km.Close()
                         End Sub)
-                    Dispositivo("tag none")
                 End Using
             End Sub)
     End Sub
