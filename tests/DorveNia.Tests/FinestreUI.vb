@@ -305,7 +305,10 @@ Public Module FinestreUI
         End Sub
     End Class
 
-    ''' <summary>At the end of the run: unplugs, closes the forms, ends the UI thread and the SOAP stand-in.</summary>
+    ''' <summary>
+    ''' At the end of the run: unplugs, closes the forms, ends the UI thread and the SOAP stand-in,
+    ''' removes the run's own temporary folder.
+    ''' </summary>
     Public NotInheritable Class Chiusura
         Implements IDisposable
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -313,6 +316,10 @@ Public Module FinestreUI
             Coda.CompleteAdding()
             Filo.Join(TimeSpan.FromSeconds(10))
             Servizi.Dispose()
+            Try
+                If Path.GetFileName(Path.GetDirectoryName(Usb)).StartsWith("dorvenia-tests-") Then Directory.Delete(Path.GetDirectoryName(Usb), True)
+            Catch ex As Exception
+            End Try
         End Sub
     End Class
 End Module

@@ -238,7 +238,7 @@ Public Class JsTests
     Public Sub FileJscNuovoSalvaApriESalvaConNome()
         Esegui(
             Sub()
-                Dim cartella = Path.Combine(Path.GetTempPath(), "jsc-" & Guid.NewGuid().ToString("N"))
+                Dim cartella = Path.Combine(Path.GetDirectoryName(Usb), "jsc")
                 Directory.CreateDirectory(cartella)
                 Using r As New Risposte With {.NomeFile = Path.Combine(cartella, "a.jsc")}
                     Dim js = Pannello()
@@ -279,7 +279,7 @@ Public Class JsTests
             Sub()
                 Using r As New Risposte()
                     Dim js = Pannello("en-us")
-                    Dim cartella = Path.Combine(Path.GetTempPath(), "tag-" & Guid.NewGuid().ToString("N"))
+                    Dim cartella = Path.Combine(Path.GetDirectoryName(Usb), "tag")
                     Directory.CreateDirectory(cartella)
                     File.WriteAllText(Path.Combine(cartella, "senzalicenza.txt"), "seriale=305419896" & vbLf & "profilo=0" & vbLf)
                     Dispositivo("tag " & Path.Combine(cartella, "nuovo.txt"))
