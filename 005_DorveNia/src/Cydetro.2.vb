@@ -46,7 +46,17 @@ Partial Public Class Cydetro
     End Sub
 
 
-    Public Property Gestore As Long = 0
+    Private _Gestore As Long = 0
+    Public Property Gestore As Long
+        Get
+            Return _Gestore
+        End Get
+        Set(value As Long)
+            _Gestore = value
+            ' After an unplug MyCydetro is Nothing; connectionElapsed gives the new one this code.
+            If Not IsNothing(MyCydetro) Then MyCydetro.CodiceGestore = BitConverter.ToInt32(BitConverter.GetBytes(value), 0)
+        End Set
+    End Property
     Public Property ProfiloSalvato As profiloCydetro = Nothing
     ''' <summary>
     ''' LocalizeIT reads this during Load, so it must be set before the control loads.

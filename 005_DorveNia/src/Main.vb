@@ -667,6 +667,11 @@ Public Class Main
             ProfiloScelto.PrefissoAzzeramento = Dts.Tables(0).Rows(0).Item("PrefissoAzzeramento")
             'Resetta control
             Me.ActivePanel = Nothing
+            ' The panel made at an earlier choice of this profile goes, so it neither shows nor polls.
+            For Each Vecchio As Cydetro In Me.sp3.Panel2.Controls.Find("Cydetro:" & ProfiloScelto.Nome, False)
+                If Not IsNothing(Vecchio.USBDevice) Then Vecchio.USBDevice.disconnect()
+                Vecchio.Dispose()
+            Next
             ' A fresh Cydetro panel is built for each saved profile so that ProfiloSalvato is applied
             ' to a new control rather than to the one already shown.
             Me.ActivePanel = New Cydetro(Me.Gestore, culture)
@@ -1120,8 +1125,10 @@ Public Class Main
         ' Avvio is shown whenever Main is hidden, and hidden whenever Main is shown.
         My.Forms.Avvio.Visible = Not Me.Visible
         If Me.Visible Then
-            ' Only panels that already exist get the current Gestore and culture. A Cydetro panel is
-            ' not updated here.
+            ' Only panels that already exist get the current Gestore, the Bi and Js also the culture.
+            If Me.sp3.Panel2.Controls.Find("Cydetro", True).Length > 0 Then
+                DirectCast(Me.sp3.Panel2.Controls.Find("Cydetro", True)(0), Cydetro).Gestore = Me.Gestore
+            End If
             If Me.sp3.Panel2.Controls.Find("Bi", True).Length > 0 Then
                 DirectCast(Me.sp3.Panel2.Controls.Find("Bi", True)(0), Bi).Gestore = Me.Gestore
                 DirectCast(Me.sp3.Panel2.Controls.Find("Bi", True)(0), Bi).culture = culture

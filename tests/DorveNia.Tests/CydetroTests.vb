@@ -196,16 +196,26 @@ Public Class CydetroTests
                                     C(Of TextBox)(f, "txtConferma").Text = "777"
                                     Clic(f, "cmdEsegui")
                                 End Sub
-                    Dim cy = Pannello("macchina=4242" & vbLf & "antibump=6")
+                    File.WriteAllText(FileStato(), "macchina=4242" & vbLf & "antibump=6")
+                    Dim mn = ApriMain()
+                    Dispositivo("plug cydetro 12345")
+                    Attendi(Function() TypeOf mn.ActivePanel Is Cydetro AndAlso Letto(CType(mn.ActivePanel, Cydetro)))
+                    Dim cy = CType(mn.ActivePanel, Cydetro)
                     Clic(cy, "cmdResetGestore")
                     Attendi(Function() r.Testi.Contains(Ok))
                     Assert.Equal({"777", "4242", "6"}, {Stato("gestore"), Stato("macchina"), Stato("antibump")})
                     Clic(cy, "btnLeggi")
                     Attendi(Function() r.Testi.Contains(Testi.GetString("gestore_errato")))
-                    ' The code Main hands on after logging in with 777 reaches the device at the next plug.
-                    cy.Gestore = 777
+                    ' Main closed and opened from Avvio with 777 hands that code to its panel at once,
+                    ' which then reads the device still plugged, and again after a replug.
+                    mn.Close()
+                    Assert.Same(mn, FinestreUI.ApriMain("777"))
+                    Assert.Equal(777, cy.MyCydetro.CodiceGestore)
+                    Attendi(Function() mn.ActivePanel Is cy)
+                    Rilegge(cy)
                     Rilegge(cy, riattacca:=True)
                     Assert.Equal("4242", C(Of TextBox)(cy, "txtCodiceMacchina").Text)
+                    Assert.Single(r.Testi.Where(Function(t) t = Testi.GetString("gestore_errato")))
                 End Using
             End Sub)
     End Sub
@@ -276,6 +286,20 @@ Public Class CydetroTests
                         Assert.Equal(salvato, valori(pr))
                         Clic(pr, "cmdExport")
                         Assert.Equal(Testi.GetString("esportazione_ok"), r.Testi.Last())
+
+                        ' Another profile opened in that panel is gone when the node is chosen again.
+                        XMLUtil.Util.xmlfilename = esportato
+                        XMLUtil.Util.Myset("Nome", nome & "B")
+                        Clic(pr, "cmdOpen")
+                        Attendi(Function() C(Of Label)(pr, "lblProfilo").Text = nome & "B")
+                        albero.SelectedNode = albero.Nodes.Find("Cydetro", True).Single()
+                        albero.SelectedNode = nodo
+                        Assert.True(pr.IsDisposed)
+                        pr = CType(mn.ActivePanel, Cydetro)
+                        Assert.Same(pr, C(Of SplitContainer)(mn, "sp3").Panel2.Controls.Cast(Of Control)().Single(Function(p) p.Visible))
+                        Attendi(Function() Letto(pr) AndAlso C(Of NumericUpDown)(pr, "numAntibump").Value = 9)
+                        Assert.Equal(nome, C(Of Label)(pr, "lblProfilo").Text)
+                        Assert.Equal(salvato, valori(pr))
                         Clic(pr, "cmdElimina")
                         Assert.False(File.Exists(Path.Combine(Application.StartupPath, nome & ".svdf")))
                         Assert.Empty(albero.Nodes.Find("Cydetro:" & nome, True))
