@@ -78,6 +78,7 @@ Public Class Util
             _doc.AppendChild(configurazione)
             _doc.Save(xmlfilename)
         Catch ex As Exception
+            _doc = Nothing
         End Try
         Return _doc
     End Function

@@ -11,6 +11,10 @@ Public Class UtilTests
         Dim doc As New Xml.XmlDocument()
         doc.Load(name)
         Assert.Equal("configurazione", doc.DocumentElement.Name)
+        ' A profile file that can't be parsed reads as empty and takes no value.
+        File.WriteAllText(name, "")
+        Assert.Null(XMLUtil.Util.MYget("Nome"))
+        Assert.False(XMLUtil.Util.Myset("Nome", "Bar Centrale"))
         File.Delete(name)
     End Sub
 End Class
