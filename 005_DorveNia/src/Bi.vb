@@ -270,7 +270,7 @@ Public Class Bi
                         )
                     Else
                         InProgrammazione(False)
-                        txtProgMultipla.Value = 1
+                        Invoke(Sub() txtProgMultipla.Value = 1)
                         MessageBox.Show(cult.GetString("ProgrammingDone"), cult.GetString("Ok"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
                 ElseIf messaggio(1) = 129 Then
@@ -290,7 +290,7 @@ Public Class Bi
                 ' Reply to InviaComandoAnnulla; status 1 closes the programming panel.
                 If messaggio(1) = 1 Then
                     InProgrammazione(False)
-                    txtProgMultipla.Value = 1
+                    Invoke(Sub() txtProgMultipla.Value = 1)
                 End If
 
             Case 8
@@ -341,8 +341,12 @@ Public Class Bi
 
     Private Sub connectionFailed(ByVal ar As System.IAsyncResult)
         TimerConnessione.Enabled = False
-        pctUsb.Image = My.Resources.NO_USB24
-        padre.AbilitaLetturaScrittura(False)
+        Invoke( _
+            Sub()
+                pctUsb.Image = My.Resources.NO_USB24
+                padre.AbilitaLetturaScrittura(False)
+            End Sub _
+        )
         If Not IsNothing(USBDevice) Then
             If USBDevice.isConnected() Then
                 USBDevice.disconnect()
