@@ -85,6 +85,11 @@ Partial Public Class Cydetro
     End Sub
     Private Sub connectionElapsed(ByVal result As IAsyncResult)
 
+        If Me.InvokeRequired Then
+            Me.Invoke(New AsyncCallback(AddressOf connectionElapsed), result)
+            Return
+        End If
+
         ' Polling stops while connected; connectionFailed and deviceDisconnected re-enable it.
         tmrConnection.Enabled = False
 
@@ -111,6 +116,11 @@ Partial Public Class Cydetro
 
     Private Sub connectionFailed(ByVal result As IAsyncResult)
 
+        If Me.InvokeRequired Then
+            Me.Invoke(New AsyncCallback(AddressOf connectionFailed), result)
+            Return
+        End If
+
         pctUsb.Image = My.Resources.Resources.NO_USB24
         padre.AbilitaLetturaScrittura(False)
         If Not IsNothing(USBDevice) Then
@@ -128,6 +138,11 @@ Partial Public Class Cydetro
     End Sub
 
     Private Sub deviceDisconnected(ByVal result As IAsyncResult)
+
+        If Me.InvokeRequired Then
+            Me.Invoke(New AsyncCallback(AddressOf deviceDisconnected), result)
+            Return
+        End If
 
         IsNothing(result.AsyncState)
         If Not IsNothing(USBDevice) Then
