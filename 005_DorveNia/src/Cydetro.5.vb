@@ -176,7 +176,7 @@ Partial Public Class Cydetro
                     f2.ShowDialog()
                 End If
             Catch ex As Exception
-
+                telefonoOk = False
             End Try
 
         End If
@@ -274,7 +274,7 @@ Partial Public Class Cydetro
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(cult.GetString("fwfile_notvalid") & vbNewLine & ex.Message, cult.GetString("Attenzione"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
     End Sub
@@ -683,7 +683,7 @@ Partial Public Class Cydetro
             ' The tree is reloaded so the saved profile appears in the list.
             padre.CaricaTreeView()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, cult.GetString("Errore"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

@@ -151,6 +151,16 @@ Public Class CydetroTests
                     Assert.Equal(6, CInt(Stato("flag0")) And 6)
                     Attendi(Function() File.Exists(Servizi.DataFile) AndAlso File.ReadAllText(Servizi.DataFile).Contains("<TelefonoSim>3351234567</TelefonoSim>"))
                     Assert.Contains("Seriale=""1971001"" utente=""mrossi""", File.ReadAllText(Servizi.DataFile))
+                    ' With the service out of reach the write is refused, not made without the SIM check.
+                    Dim servizio = Impostazioni()("DorveNia_widuserver_easy")
+                    Impostazioni()("DorveNia_widuserver_easy") = "http://127.0.0.1:9/easy.asmx"
+                    Try
+                        Clic(cy, "btnConferma")
+                        Attendi(Function() r.Testi.Contains(Testi.GetString("dispositivo_nonvalido")))
+                    Finally
+                        Impostazioni()("DorveNia_widuserver_easy") = servizio
+                    End Try
+                    Assert.Single(r.Testi.Where(Function(t) t = Ok))
                 End Using
             End Sub)
     End Sub
