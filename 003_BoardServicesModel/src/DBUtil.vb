@@ -13,8 +13,8 @@ Public Class DBUtil
     Public Shared Property DSNToUse As String = ""
 
     ''' <summary>
-    ''' Runs StrSql exactly as given and returns the filled DataSet. There is no Try here, so
-    ''' exceptions from Open or Fill reach the caller.
+    ''' Runs StrSql exactly as given and returns the filled DataSet. Exceptions from Open or Fill
+    ''' reach the caller.
     ''' </summary>
     Public Shared Function GetDTS(ByVal StrSql As String, Optional ByVal DSNToBind As String = "") As DataSet
 
@@ -32,9 +32,11 @@ Public Class DBUtil
         DA.SelectCommand = cmd
         CN.Open()
 
-        DA.Fill(DTS)
-
-        CN.Close()
+        Try
+            DA.Fill(DTS)
+        Finally
+            CN.Close()
+        End Try
         GetDTS = DTS
 
 
@@ -66,9 +68,11 @@ Public Class DBUtil
         DA.SelectCommand = cmd
         CN.Open()
 
-        DA.Fill(DTS)
-
-        CN.Close()
+        Try
+            DA.Fill(DTS)
+        Finally
+            CN.Close()
+        End Try
         GetDTS = DTS
 
 
@@ -199,6 +203,7 @@ Public Class DBUtil
             CN.Close()
             Return True
         Catch ex As Exception
+            CN.Close()
             ' ErrMsg is written only here. On success it keeps whatever the caller passed in.
             ErrMsg = ex.Message
             Return False
@@ -227,6 +232,7 @@ Public Class DBUtil
             CN.Close()
             Return True
         Catch ex As Exception
+            CN.Close()
             ErrMsg = ex.Message
             Return False
         End Try
@@ -335,6 +341,7 @@ Public Class DBUtil
             CN.Close()
             Return 1
         Catch ex As Exception
+            CN.Close()
             Return 0
         End Try
     End Function
@@ -377,6 +384,7 @@ Public Class DBUtil
             CN.Close()
             Return 1
         Catch ex As Exception
+            CN.Close()
             Return 0
         End Try
 
