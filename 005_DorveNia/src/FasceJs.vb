@@ -140,7 +140,7 @@ Public Class fascejs
 
     Private Sub txtNFasce_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txtNFasce.KeyUp
 
-        grdJsFascePrezzi.Rows(0).Cells(0).Selected = True
+        grdJsFascePrezzi.CurrentCell = grdJsFascePrezzi.Rows(0).Cells(0)
         Dim nfasce As Integer = Val(txtNFasce.Text)
         If nfasce = 0 Then
             txtNFasce.Text = "1"
