@@ -41,24 +41,27 @@ Public Class FileUtil
         tDESalg.Key = System.Text.ASCIIEncoding.ASCII.GetBytes(sKey)
         tDESalg.IV = System.Text.ASCIIEncoding.ASCII.GetBytes(sKey)
 
-        Dim fsInput As New System.IO.FileStream(sInputFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+        Using fsInput As New System.IO.FileStream(sInputFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
-        Dim decryptor As System.Security.Cryptography.ICryptoTransform = tDESalg.CreateDecryptor()
+            Dim decryptor As System.Security.Cryptography.ICryptoTransform = tDESalg.CreateDecryptor()
 
-        Dim cryptostream As New System.Security.Cryptography.CryptoStream(fsInput, decryptor, System.Security.Cryptography.CryptoStreamMode.Read)
-        Dim mstream As New System.IO.MemoryStream()
-        cryptostream.CopyTo(mstream)
-        mstream.Position = 0
+            Using cryptostream As New System.Security.Cryptography.CryptoStream(fsInput, decryptor, System.Security.Cryptography.CryptoStreamMode.Read)
+                Dim mstream As New System.IO.MemoryStream()
+                cryptostream.CopyTo(mstream)
+                mstream.Position = 0
 
-        Dim reader As New System.IO.StreamReader(mstream)
+                Dim reader As New System.IO.StreamReader(mstream)
 
-        While Not reader.EndOfStream
-            Versione = reader.ReadLine
-        End While
+                While Not reader.EndOfStream
+                    Versione = reader.ReadLine
+                End While
 
-        mstream.Position = 0
+                mstream.Position = 0
 
-        Return mstream
+                Return mstream
+
+            End Using
+        End Using
 
     End Function
 End Class
