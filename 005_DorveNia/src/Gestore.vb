@@ -17,13 +17,14 @@ Public Class Gestore
         If txtCodice.Text.Length > 0 Then
 
             'scrivi codice ed esegui azione
-            If CInt(txtCodice.Text) > 4000000000L Then
+            Dim lcCodice As Long
+            If Not Long.TryParse(txtCodice.Text.Trim, lcCodice) OrElse lcCodice > 4000000000L Then
                 MessageBox.Show(cult.GetString("codice_gestore_ko"), cult.GetString("Attenzione"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtCodice.Focus()
                 txtCodice.SelectAll()
                 Exit Sub
             Else
-                Main.Gestore = CInt(txtCodice.Text.Trim)
+                Main.Gestore = lcCodice
                 EseguiAzione()
 
             End If
