@@ -137,7 +137,13 @@ Partial Public Class Js
   Private Sub connectionFailed(ar As IAsyncResult)
     isUsbAlreadyConnected = False
     TimerConnessione.Enabled = False
-    Me.pctUsb.Image = My.Resources.NO_USB24
+    If Me.InvokeRequired Then
+      Me.Invoke(New EseguiAsincrono(Sub()
+                                      Me.pctUsb.Image = My.Resources.NO_USB24
+                                    End Sub))
+    Else
+      Me.pctUsb.Image = My.Resources.NO_USB24
+    End If
     If Not IsNothing(JsHidUSBDevice) Then
       If JsHidUSBDevice.isConnected Then
         JsHidUSBDevice.disconnect()
@@ -254,7 +260,7 @@ Partial Public Class Js
       cmdConfMacchina.AbilitaBattesimoChiavi = chkAbilitaCreazioneChiaviUtente.Checked
       ' Several options come from "disable" checkboxes, so the checkbox state is negated to get
       ' the enable flag.
-      cmdConfMacchina.AbilitaBTUtenti = Not chkEnableBTUser.Checked
+      cmdConfMacchina.AbilitaBTUtenti = chkEnableBTUser.Checked
       cmdConfMacchina.AbilitaEvaBT = Not chkDisableEVABT.Checked
       cmdConfMacchina.AbilitaEVAIrda = Not chkDisableIrDa.Checked
       cmdConfMacchina.AbilitaLettoreBanconote = True
@@ -568,6 +574,7 @@ Partial Public Class Js
   Private Sub writeCommandError(ar As IAsyncResult)
     ' Remaining commands are dropped so nothing more is sent after a failed write.
     CodaComandiUSB.Clear()
+    InTrasmissioneDati(False)
     MessageBox.Show(cult.GetString("ErroreTrasferimentoDati"), cult.GetString("Errore"), MessageBoxButtons.OK, MessageBoxIcon.Error)
   End Sub
 
