@@ -163,6 +163,10 @@ Partial Public Class Js
 
     Private Sub registradatidispositivoCompleted(ByVal sender As Object, ByVal e As registradatidispositivoCompletedEventArgs)
         ' A Nothing result shows no message. An empty result reports that sending failed.
+        If IsNothing(e.Error) = False Then
+            MsgBox("Impossibile inviare i dati!", MsgBoxStyle.Exclamation, "Errore in sincronizzazione con il server")
+            Return
+        End If
         If IsNothing(e.Result) = False Then
             If e.Result.Length > 0 Then
                 Dim risp As GenericResponse = Newtonsoft.Json.JsonConvert.DeserializeObject(Of GenericResponse)(e.Result)

@@ -131,6 +131,15 @@ Public Class JsTests
                         Dim salvata = XDocument.Load(Servizi.DataFile).Root.Elements("configurazioneJs").Last()
                         Assert.Equal({"1981000000000001", "3f6b2c1e-8a4d-4e21-9b7a-0c5d2e4f6a81"}, {salvata.Attribute("seriale").Value, salvata.Attribute("utente").Value})
                         Assert.Equal(12345, CInt(JObject.Parse(salvata.Value)("Device")("Configurazione")("CodiceGestore")))
+                        ' With the cloud out of reach the sync reports it, and the panel goes on.
+                        Dim cloud = impostazioni("DorveNia_wellaren_sync")
+                        impostazioni("DorveNia_wellaren_sync") = "http://127.0.0.1:9/wellaren/sync.asmx"
+                        Try
+                            Clic(js, "btnConferma")
+                            Attendi(Function() r.Testi.Contains("Impossibile inviare i dati!"))
+                        Finally
+                            impostazioni("DorveNia_wellaren_sync") = cloud
+                        End Try
                         ' Leggi info: device and operator info, then the firmware check with the user's name.
                         Scrivi(js, "txtDescrizioneDA", "")
                         While richieste.TryDequeue(Nothing) : End While
