@@ -603,7 +603,7 @@ Partial Public Class Js
                     output.Close()
                     MsgBox("Salvataggio eseguito correttamente!", MsgBoxStyle.Information, "Operazione eseguita")
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             Else
                 Dim saveFileDialog As System.Windows.Forms.SaveFileDialog = New System.Windows.Forms.SaveFileDialog
