@@ -30,6 +30,7 @@ Public Class JsKeyInfo
                     ' 16, value 17-20, giving 21 bytes.
                     DataLen = 21
                 Case Else
+                    DataLen = 13
             End Select
         End If
         Checksum = utility.GetCRC16(Data, 0, DataLen)
