@@ -101,10 +101,9 @@ Public Class bi_operatore
         If Not IsNothing(MyCard) Then
             operatore_txtNumBlocchi.Text = MyCard.NumeroKIT.ToString
             operatore_txtQtaBlocco.Text = MyCard.QuantitaXKit.ToString
+            ' This throws if padre was not assigned before SetMyCard.
+            padre.ActiveProfileCode = MyCard.CodiceProfilo
         End If
-
-        ' This throws if padre was not assigned before SetMyCard.
-        padre.ActiveProfileCode = MyCard.CodiceProfilo
     End Sub
 
     ''' <summary>
