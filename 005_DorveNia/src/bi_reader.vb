@@ -55,6 +55,9 @@ Public Class bi_reader
     End Sub
 
     Private Sub bi_reader_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If IsNothing(cult) Then
+            LocalizeIT(culture)
+        End If
         CaricaLista()
     End Sub
     Private Sub VisualizzaCard(ByVal DataList As ArrayList)
