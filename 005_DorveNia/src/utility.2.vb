@@ -23,7 +23,7 @@ Public Class utility
 		Dim retCrc As UShort
 		retCrc = 0
 		For ii As Integer = StartIndex To EndIndex - 1
-			retCrc = retCrc + Sorgente(ii)
+			retCrc = CUShort((CInt(retCrc) + Sorgente(ii)) And &HFFFF)
 		Next
 		Return retCrc
 	End Function
@@ -74,7 +74,8 @@ Public Class utility
 	As Long
 
 		If isBigEndian <> Not BitConverter.IsLittleEndian Then
-			Array.Reverse(Sorgente)
+			Sorgente = CampoInvertito(Sorgente, StartPosition, TotByte)
+			StartPosition = 0
 		End If
 		Dim Value As Long
 
@@ -91,14 +92,21 @@ Public Class utility
 		End Select
 		Return Value
 	End Function
+	Private Shared Function CampoInvertito(ByVal Sorgente() As Byte, ByVal StartPosition As Integer, ByVal Len As Integer) As Byte()
+		Dim campo(Len - 1) As Byte
+		Array.Copy(Sorgente, StartPosition, campo, 0, Len)
+		Array.Reverse(campo)
+		Return campo
+	End Function
 	Public Shared Function ConvertToInt _
 	(ByVal Sorgente() As Byte, ByVal StartPosition As Integer, ByVal Len As Integer, ByVal isBigEndian As Boolean) As _
 	Integer
 		Dim ret As Integer
 		ret = 0
 		Dim j As Integer
-		If isBigEndian <> Not BitConverter.IsLittleEndian Then
-			Array.Reverse(Sorgente)
+		If Not isBigEndian Then
+			Sorgente = CampoInvertito(Sorgente, StartPosition, Len)
+			StartPosition = 0
 		End If
 		For j = Len - 1 To 0 Step -1
 			' After the optional reversal, bytes are assembled most significant first, as in the
@@ -329,8 +337,8 @@ Public Class utility
 
 	Public Shared Function GetDatasetPrefissi(Optional ByVal FileName As String = "") As DataSet
 		Dim dts As New DataSet
-		dts.ReadXml(Application.StartupPath & "\prefissi.xml", XmlReadMode.ReadSchema)
-		dts.ReadXml(Application.StartupPath & "\prefissi.xml")
+		dts.ReadXmlSchema(Application.StartupPath & "\prefissi.xml")
+		dts.ReadXml(Application.StartupPath & "\prefissi.xml", XmlReadMode.IgnoreSchema)
 		Return dts
 	End Function
 
@@ -481,7 +489,8 @@ Public Class utility
 		Try
 			' The resource key is the trimmed control name; any failure is swallowed so the
 			' remaining controls still get their text.
-			c.Text = cult.GetString(c.Name.Trim)
+			Dim testo As String = cult.GetString(c.Name.Trim)
+			If testo IsNot Nothing Then c.Text = testo
 		Catch ex As Exception
 
 		End Try
