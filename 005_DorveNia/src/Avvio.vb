@@ -98,8 +98,8 @@ Public Class Avvio
     ''' <remarks>5.0.0.XXX</remarks>
     Private Function caricaDTSLingue() As DataSet
         Dim dts As New DataSet
-        dts.ReadXml(Application.StartupPath & "\Lingue.xml", XmlReadMode.ReadSchema)
-        dts.ReadXml(Application.StartupPath & "\Lingue.xml")
+        dts.ReadXmlSchema(Application.StartupPath & "\Lingue.xml")
+        dts.ReadXml(Application.StartupPath & "\Lingue.xml", XmlReadMode.IgnoreSchema)
         Return dts
     End Function
 
