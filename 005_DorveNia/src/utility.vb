@@ -21,19 +21,21 @@ Public Class UIUtility
 
     ''' <summary>
     ''' The resource key is the control's Name. Only the five listed types are touched. A key
-    ''' missing from the resources makes GetString return Nothing, which leaves the caption empty.
+    ''' missing from the resources leaves the caption as it is.
     ''' </summary>
     Private Sub CaricaLinguaControllo(ByRef c As Control, ByVal cult As System.Resources.ResourceManager)
+        Dim testo As String = cult.GetString(c.Name)
+        If IsNothing(testo) Then Exit Sub
         If TypeOf (c) Is Label Then
-            CType(c, Label).Text = cult.GetString(CType(c, Label).Name)
+            CType(c, Label).Text = testo
         ElseIf TypeOf (c) Is GroupBox Then
-            CType(c, GroupBox).Text = cult.GetString(CType(c, GroupBox).Name)
+            CType(c, GroupBox).Text = testo
         ElseIf TypeOf (c) Is Button Then
-            CType(c, Button).Text = cult.GetString(CType(c, Button).Name)
+            CType(c, Button).Text = testo
         ElseIf TypeOf (c) Is CheckBox Then
-            CType(c, CheckBox).Text = cult.GetString(CType(c, CheckBox).Name)
+            CType(c, CheckBox).Text = testo
         ElseIf TypeOf (c) Is RadioButton Then
-            CType(c, RadioButton).Text = cult.GetString(CType(c, RadioButton).Name)
+            CType(c, RadioButton).Text = testo
         End If
 
     End Sub
