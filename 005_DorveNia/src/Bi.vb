@@ -871,7 +871,7 @@ Public Class Bi
             ' (0x12C) is written 01 2C.
             WriteBlock(2) = {ValoreBattuta(1), ValoreBattuta(0), Matricola(2), Matricola(1), Matricola(0), ByteArray(0), ByteArray(1), Sottoscorta(0)}
             ' Bytes 24–25 carry ValoreBattuta high byte first, matching the read at offset 24.
-            WriteBlock(3) = New Byte() {BitConverter.GetBytes(CInt(ValoreDecimale))(1), BitConverter.GetBytes(CInt(ValoreDecimale))(0), 0, 0, 0, 0, 0, 0}
+            WriteBlock(3) = New Byte() {BitConverter.GetBytes(ValoreDecimale)(1), BitConverter.GetBytes(ValoreDecimale)(0), 0, 0, 0, 0, 0, 0}
             WriteBlock(4) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
             WriteBlock(5) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
             WriteBlock(6) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}
@@ -1073,7 +1073,7 @@ Public Class Bi
                 WriteBlock(2) = New Byte() {BattuteDisponibili(1), BattuteDisponibili(0), ValoreSingolumalBattitura(2), ValoreSingolumalBattitura(1), ValoreSingolumalBattitura(0), 0, 0, 0}
             ElseIf card.CodiceProfilo = 6 Then
                 ValoreDecimale = Integer.Parse(card.Valore.ToString.Replace(",", "").Trim)
-                ValoreSingolumalBattitura = BitConverter.GetBytes(CInt(ValoreDecimale))
+                ValoreSingolumalBattitura = BitConverter.GetBytes(ValoreDecimale)
                 ' For profile 6 only bytes 18–20 are filled, with Valore.
                 WriteBlock(2) = New Byte() {0, 0, ValoreSingolumalBattitura(2), ValoreSingolumalBattitura(1), ValoreSingolumalBattitura(0), 0, 0, 0}
             End If

@@ -337,7 +337,7 @@ Partial Public Class Cydetro
                 ' declines. connectionElapsed and connectionFailed clear it again.
                 RichiestaAggiornamentoFwEffettuata = True
 
-                Dr = DtsFileFw.Tables(0).Select("CodiceModello='" + CStr(MyCydetro.Modello) + "'")
+                Dr = DtsFileFw.Tables(0).Select("CodiceModello='" + MyCydetro.Modello + "'")
                 If Dr.Length > 0 Then
                     ' Drops the first two characters of Versione, then joins the next three
                     ' two-character pairs with dots. For example, "AB010203" gives "01.02.03",

@@ -126,7 +126,7 @@ Partial Public Class Cydetro
                 Packet(DataStart_position + 19) = StringToByte.Length
 
                 For i As Integer = 0 To StringToByte.Length - 1
-                    Packet(i + DataStart_position) = CByte(AscW(CChar(StringToByte.ToCharArray(i, 1)(0))))
+                    Packet(i + DataStart_position) = CByte(AscW(StringToByte.ToCharArray(i, 1)(0)))
                 Next
 
             Case 1
@@ -153,7 +153,7 @@ Partial Public Class Cydetro
                 Packet(DataStart_position + 19) = StringToByte.Length
 
                 For i As Integer = 0 To StringToByte.Length - 1
-                    Packet(i + DataStart_position) = CByte(AscW(CChar(StringToByte.ToCharArray(i, 1)(0))))
+                    Packet(i + DataStart_position) = CByte(AscW(StringToByte.ToCharArray(i, 1)(0)))
                 Next
             Case 2
                 'Prefisso e numero Ricarica5
@@ -173,7 +173,7 @@ Partial Public Class Cydetro
                     Packet(DataStart_position + 19) = StringToByte.Length
 
                     For i As Integer = 0 To StringToByte.Length - 1
-                        Packet(i + DataStart_position) = CByte(AscW(CChar(StringToByte.ToCharArray(i, 1)(0))))
+                        Packet(i + DataStart_position) = CByte(AscW(StringToByte.ToCharArray(i, 1)(0)))
                     Next
                 End If
             Case 3
@@ -191,7 +191,7 @@ Partial Public Class Cydetro
                     Packet(DataStart_position + 19) = StringToByte.Length
 
                     For i As Integer = 0 To StringToByte.Length - 1
-                        Packet(i + DataStart_position) = CByte(AscW(CChar(StringToByte.ToCharArray(i, 1)(0))))
+                        Packet(i + DataStart_position) = CByte(AscW(StringToByte.ToCharArray(i, 1)(0)))
                     Next
                 End If
             Case 4
@@ -210,7 +210,7 @@ Partial Public Class Cydetro
                     Packet(DataStart_position + 19) = StringToByte.Length
 
                     For i As Integer = 0 To StringToByte.Length - 1
-                        Packet(i + DataStart_position) = CByte(AscW(CChar(StringToByte.ToCharArray(i, 1)(0))))
+                        Packet(i + DataStart_position) = CByte(AscW(StringToByte.ToCharArray(i, 1)(0)))
                     Next
                 End If
             Case 5
@@ -229,7 +229,7 @@ Partial Public Class Cydetro
                     Packet(DataStart_position + 19) = StringToByte.Length
 
                     For i As Integer = 0 To StringToByte.Length - 1
-                        Packet(i + DataStart_position) = CByte(AscW(CChar(StringToByte.ToCharArray(i, 1)(0))))
+                        Packet(i + DataStart_position) = CByte(AscW(StringToByte.ToCharArray(i, 1)(0)))
                     Next
                 End If
             Case 6
@@ -253,7 +253,7 @@ Partial Public Class Cydetro
                 Packet(DataStart_position + 19) = StringToByte.Length
 
                 For i As Integer = 0 To StringToByte.Length - 1
-                    Packet(i + DataStart_position) = CByte(AscW(CChar(StringToByte.ToCharArray(i, 1)(0))))
+                    Packet(i + DataStart_position) = CByte(AscW(StringToByte.ToCharArray(i, 1)(0)))
                 Next
             Case 7
                 'Prefisso e numero statistiche
@@ -279,7 +279,7 @@ Partial Public Class Cydetro
                 Packet(DataStart_position + 19) = StringToByte.Length
 
                 For i As Integer = 0 To StringToByte.Length - 1
-                    Packet(i + DataStart_position) = CByte(AscW(CChar(StringToByte.ToCharArray(i, 1)(0))))
+                    Packet(i + DataStart_position) = CByte(AscW(StringToByte.ToCharArray(i, 1)(0)))
                 Next
             Case 8
                 'Prefisso e numero ACK
@@ -297,7 +297,7 @@ Partial Public Class Cydetro
                     Packet(DataStart_position + 19) = StringToByte.Length
 
                     For i As Integer = 0 To StringToByte.Length - 1
-                        Packet(i + DataStart_position) = CByte(AscW(CChar(StringToByte.ToCharArray(i, 1)(0))))
+                        Packet(i + DataStart_position) = CByte(AscW(StringToByte.ToCharArray(i, 1)(0)))
                     Next
                 End If
 
@@ -390,7 +390,7 @@ Partial Public Class Cydetro
                 If VersioneToUpload.Length > 0 Then
                     Packet(CMDCode_position) = &HCA 'invio firmware
                     For i As Integer = 0 To 7
-                        Packet(i + DataStart_position) = CByte(AscW(CChar(VersioneToUpload.ToCharArray(i, 1)(0))))
+                        Packet(i + DataStart_position) = CByte(AscW(VersioneToUpload.ToCharArray(i, 1)(0)))
                     Next
                 End If
         End Select

@@ -356,7 +356,7 @@ Partial Public Class Cydetro
                     MyCydetro.ValoreRicarica = messaggio(DR_ValRicarica)
                 End If
 
-                MyCydetro.Seriale = utility.ConvertToString(messaggio, DR_SerialNumberPosition, DR_SerialNumberLen).ToString
+                MyCydetro.Seriale = utility.ConvertToString(messaggio, DR_SerialNumberPosition, DR_SerialNumberLen)
                 ' A blank serial number marks packet 9 as invalid, and ReadAll then does not print
                 ' it.
                 If MyCydetro.Seriale.Trim.Length = 0 Then

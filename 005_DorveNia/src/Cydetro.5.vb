@@ -578,7 +578,7 @@ Partial Public Class Cydetro
                 ftmp.password = Main.utente.Password
             End If
 
-            ftmp.ActionFor = CType(Me, Cydetro)
+            ftmp.ActionFor = Me
             ftmp.ActionForName = "Cydetro"
             ftmp.ShowDialog()
         End With

@@ -114,8 +114,8 @@ Partial Public Class Js
         jsConfigurazione.AbilitaBTUtenti = chkEnableBTUser.Checked
         ' The form shows "disable" boxes while the configuration stores "enable" flags, so each is
         ' inverted here and inverted back when the form is filled.
-        jsConfigurazione.AbilitaResto = Not CBool(chkJsDisableChange.Checked)
-        jsConfigurazione.AbilitaSuoni = Not CBool(chkJsDisableSound.Checked)
+        jsConfigurazione.AbilitaResto = Not chkJsDisableChange.Checked
+        jsConfigurazione.AbilitaSuoni = Not chkJsDisableSound.Checked
         jsConfigurazione.AbilitaEvaBT = Not chkDisableEVABT.Checked
         jsConfigurazione.AbilitaEVAIrda = Not chkDisableIrDa.Checked
 
@@ -180,7 +180,7 @@ Partial Public Class Js
             chkJsDisableSound.Checked = Not devconf.Configurazione.AbilitaSuoni
             chkDisableEVABT.Checked = Not devconf.Configurazione.AbilitaEvaBT
             chkDisableIrDa.Checked = Not devconf.Configurazione.AbilitaEVAIrda
-            chkAbilitaCreazioneChiaviUtente.Checked = CBool(devconf.Configurazione.AbilitaBattesimoChiavi)
+            chkAbilitaCreazioneChiaviUtente.Checked = devconf.Configurazione.AbilitaBattesimoChiavi
             chkJsVisualizzaPrezzi.Checked = devconf.Configurazione.VisualizzaPrezzi
             chkAbilitaValidatore.Checked = devconf.Configurazione.AbilitaValidatore
             chkEnableBTUser.Checked = devconf.Configurazione.AbilitaBTUtenti

@@ -121,9 +121,9 @@ Public Class bi_clone
             If Me.MyCard.UsaValori Then
                 Me.lblValueTipoErogazioni.Text = cult.GetString("rdoPrepagataValore")
                 ' Valore Battuta
-                Me.lblValueValoreConsumazione.Text = Format((Me.MyCard.ValoreBattuta / 100), "Standard").ToString
+                Me.lblValueValoreConsumazione.Text = Format((Me.MyCard.ValoreBattuta / 100), "Standard")
                 ' Credito
-                Me.lblValueCredito.Text = Format((Me.MyCard.CreditoInMacchinaValore / 100), "Standard").ToString
+                Me.lblValueCredito.Text = Format((Me.MyCard.CreditoInMacchinaValore / 100), "Standard")
                 ' Sottoscorta - Valore di soglia
                 Me.lblValueValoreSottoscorta.Visible = False
                 Me.lblValoreSottoscorta.Visible = False

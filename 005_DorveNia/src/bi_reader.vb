@@ -114,7 +114,7 @@ Public Class bi_reader
             If DirectCast(DataList.Item(i), Reader).UsaValori Then
                 ' In value mode the amounts are hundredths, so a ValoreBattuta of 250 becomes 2.5
                 ' before formatting.
-                l.SubItems.Add(Format(((CType(DirectCast(DataList.Item(i), Reader).ValoreBattuta, Decimal) / 100).ToString), "Standard"))
+                l.SubItems.Add(Format(((DirectCast(DataList.Item(i), Reader).ValoreBattuta / 100).ToString), "Standard"))
                 If DirectCast(DataList.Item(i), Reader).ValoreBattuta <> 0 Then
                     l.SubItems.Add(Format((DirectCast(DataList.Item(i), Reader).CreditoInMacchina / 100).ToString(), "Standard"))
                 Else

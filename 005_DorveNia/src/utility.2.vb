@@ -151,7 +151,7 @@ Public Class utility
 		End If
 		For j = 0 To Len - 1
 			' Hex gives "A" for 10; padding and replacing the space turns it into "0A".
-			ret = ret & Conversion.Hex(Sorgente(StartPosition + j)).ToString.PadLeft(2).Replace(" ", "0")
+			ret = ret & Conversion.Hex(Sorgente(StartPosition + j)).PadLeft(2).Replace(" ", "0")
 			If spaceAfterByte = True Then
 				ret = ret & " "
 			End If
