@@ -87,9 +87,7 @@ Public Class Avvio
     ''' </summary>
     ''' <remarks>5.0.0.XXX</remarks>
     Private Sub CaricaComboLingue()
-        Dim dts As New DataSet
-        dts = caricaDTSLingue()
-        Util.CaricaCombo(cmbLingua, dts, "it-it", False, "-- Selezionare --", False)
+        Util.CaricaCombo(cmbLingua, caricaDTSLingue(), "it-it", False, "-- Selezionare --", False)
     End Sub
     ''' <summary>
     ''' Caricamento dei dati nel dataset dal file di configurazione xml

@@ -421,8 +421,7 @@ Partial Public Class Cydetro
                 Dim fileName As String = dlg.FileName
 
 
-                Dim myds As New DataSet
-                myds = GetDatasetFromFile(fileName)
+                Dim myds As DataSet = GetDatasetFromFile(fileName)
                 ' Only the first row is read. A file with no tables throws here and ends in the
                 ' Catch.
                 If myds.Tables(0).Rows.Count > 0 Then

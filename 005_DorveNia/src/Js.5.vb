@@ -589,8 +589,7 @@ Partial Public Class Js
         settings.ContractResolver = resolver
         settings.DateFormatHandling = DateFormatHandling.IsoDateFormat
         If Not IsNothing(MyJs) Then
-            Dim tabellaFS As New JsDevice
-            tabellaFS = MyJs
+            Dim tabellaFS As JsDevice = MyJs
             tabellaFS.ListaPrezzi = MyJs.ListaPrezzi.PrelevaPrimeFasce(MyJs.ListaPrezzi.NFasce)
 
             tabella = JsonConvert.SerializeObject(tabellaFS, settings)

@@ -25,10 +25,7 @@ Public Class JsDebug
     ''' a blank line.
     ''' </summary>
     Sub AddText(ByVal mytesto As String)
-        Dim a As TextBox
-
-        a = txtDebug
-        a.Text = a.Text + vbCrLf + mytesto
+        txtDebug.Text = txtDebug.Text + vbCrLf + mytesto
 
     End Sub
 

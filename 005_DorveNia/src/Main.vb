@@ -632,9 +632,7 @@ Public Class Main
                     Else
                         Dim tmpChar = tmpSplit(0)
                         Dim tmpName = tmpSplit(1)
-                        Dim MiaConfigurazioneDataSet As New DataSet
-                        MiaConfigurazioneDataSet = utility.GetDatasetFromFile(Application.StartupPath & "\" & tmpName & ".svdf")
-                        AttivaSottoProfiliCydetro(MiaConfigurazioneDataSet)
+                        AttivaSottoProfiliCydetro(utility.GetDatasetFromFile(Application.StartupPath & "\" & tmpName & ".svdf"))
                     End If
             End Select
         End If

@@ -217,8 +217,7 @@ Public Class bi_setup
     End Sub
 
     Private Sub InizializzaAspettoToggle()
-        Dim colore As New System.Drawing.Color()
-        colore = Color.FromArgb(27, 161, 226)
+        Dim colore As System.Drawing.Color = Color.FromArgb(27, 161, 226)
         tglDeconto.InActiveColor = colore
         tglTasto.InActiveColor = colore
         tglPompa.InActiveColor = colore

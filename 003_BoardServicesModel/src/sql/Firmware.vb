@@ -21,8 +21,7 @@ Public Class Firmware
     Public Function FindById(ByVal MyId As Integer, ByVal DSNToUse As String) As Firmware
 
         Dim ClassToReturn As New Firmware
-        Dim DSloadToUse As New DataSet
-        DSloadToUse = DBUtil.GetDTS("Select * from fw where idfw=" & MyId, DSNToUse)
+        Dim DSloadToUse As DataSet = DBUtil.GetDTS("Select * from fw where idfw=" & MyId, DSNToUse)
         If DSloadToUse.Tables.Item(0).Rows.Count > 0 Then
             ClassToReturn.IdFirmware = DSloadToUse.Tables.Item(0).Rows(0).Item("idfw").ToString
             If Not IsDBNull(DSloadToUse.Tables.Item(0).Rows(0).Item("Guid")) Then
@@ -85,8 +84,7 @@ Public Class Firmware
     Public Function FindByWhereCondition(ByVal whereCondition As String, ByVal DSNToUse As String) As List(Of Firmware)
         Dim ListToReturn As New List(Of Firmware)
         Dim [myClass] As Firmware
-        Dim DStoUse As New DataSet
-        DStoUse = DBUtil.GetDTS("Select idfw from fw where " & whereCondition, DSNToUse)
+        Dim DStoUse As DataSet = DBUtil.GetDTS("Select idfw from fw where " & whereCondition, DSNToUse)
         For c = 0 To DStoUse.Tables.Item(0).Rows.Count - 1
             [myClass] = New Firmware
             [myClass] = [myClass].FindById(DStoUse.Tables.Item(0).Rows(c).Item(0), DSNToUse)

@@ -107,8 +107,7 @@ Public Class LogAccess
 
     Public Function FindById(MyId As Integer, DSNToUse As String) As LogAccess
         Dim myLogAccess As New LogAccess
-        Dim myDS As New DataSet
-        myDS = DBUtil.GetDTS("Select * from LogAccess where IdLogAccess=" & MyId, DSNToUse)
+        Dim myDS As DataSet = DBUtil.GetDTS("Select * from LogAccess where IdLogAccess=" & MyId, DSNToUse)
         If myDS.Tables(0).Rows.Count > 0 Then
             myLogAccess.IdLogAccess = myDS.Tables(0).Rows(0)("IdLogAccess").ToString()
             If Not IsDBNull(myDS.Tables(0).Rows(0)("Guid")) Then
@@ -156,8 +155,7 @@ Public Class LogAccess
     Public Function FindByWhereCondition(whereCondition As [String], DSNToUse As String) As List(Of LogAccess)
         Dim myListLogAccess As New List(Of LogAccess)
         Dim myLogAccess As LogAccess
-        Dim myDS As New DataSet
-        myDS = DBUtil.GetDTS("Select IdLogAccess from LogAccess where " & whereCondition, DSNToUse)
+        Dim myDS As DataSet = DBUtil.GetDTS("Select IdLogAccess from LogAccess where " & whereCondition, DSNToUse)
         For i As Integer = 0 To myDS.Tables(0).Rows.Count - 1
             myLogAccess = New LogAccess()
             myLogAccess = myLogAccess.FindById(myDS.Tables(0).Rows(i)(0), DSNToUse)
@@ -170,8 +168,7 @@ Public Class LogAccess
 
     Public Function FindByGuid(MyGuid As String, DSNToUse As String) As LogAccess
         Dim myLogAccess As New LogAccess
-        Dim myDS As New DataSet
-        myDS = DBUtil.GetDTS("Select * from LogAccess where Guid='" & Replace(MyGuid, "'", "''") & "'", DSNToUse)
+        Dim myDS As DataSet = DBUtil.GetDTS("Select * from LogAccess where Guid='" & Replace(MyGuid, "'", "''") & "'", DSNToUse)
         If myDS.Tables(0).Rows.Count > 0 Then
             myLogAccess.IdLogAccess = myDS.Tables(0).Rows(0)("IdLogAccess").ToString()
             If Not IsDBNull(myDS.Tables(0).Rows(0)("Guid")) Then
@@ -202,7 +199,6 @@ Public Class LogAccess
     Public Function UpdateInDB(DSNToUse As String) As Long
         Dim dbParameter As New Util.Dbparameter
         Dim dbCondition As New Util.Dbparameter
-        Dim count As Long = 0
         dbCondition.Add("@IdLogAccess", SqlDbType.Int, IdLogAccess)
         dbParameter.Add("@Guid", SqlDbType.UniqueIdentifier, Guid)
         dbParameter.Add("@IdBoard", SqlDbType.Int, IdBoard)
@@ -213,8 +209,7 @@ Public Class LogAccess
         dbParameter.Add("@Operazione", SqlDbType.VarChar, Operazione)
         dbParameter.Add("@AppVersion", SqlDbType.VarChar, AppVersion)
         dbParameter.Add("@UserName", SqlDbType.VarChar, UserName)
-        count = DBUtil.UpdateInDB("LogAccess", dbParameter, dbCondition, DSNToUse)
-        Return count
+        Return DBUtil.UpdateInDB("LogAccess", dbParameter, dbCondition, DSNToUse)
     End Function
 
 End Class

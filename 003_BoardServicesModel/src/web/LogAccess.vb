@@ -26,8 +26,7 @@ Public Class LogAccess
     Public Function FindById(ByVal MyId As Integer, ByVal DSNToUse As String) As LogAccess
 
         Dim ClassToReturn As New LogAccess
-        Dim DSloadToUse As New DataSet
-        DSloadToUse = DbUtil.GetDTS("Select * from LogAccess where IdLogAccess=" & MyId, DSNToUse)
+        Dim DSloadToUse As DataSet = DbUtil.GetDTS("Select * from LogAccess where IdLogAccess=" & MyId, DSNToUse)
         If DSloadToUse.Tables.Item(0).Rows.Count > 0 Then
             ClassToReturn.IdLogAccess = DSloadToUse.Tables.Item(0).Rows(0).Item("IdLogAccess").ToString
             If Not IsDBNull(DSloadToUse.Tables.Item(0).Rows(0).Item("Guid")) Then
@@ -94,8 +93,7 @@ Public Class LogAccess
     Public Function FindByWhereCondition(ByVal whereCondition As String, ByVal DSNToUse As String) As List(Of LogAccess)
         Dim ListToReturn As New List(Of LogAccess)
         Dim [myClass] As LogAccess
-        Dim DStoUse As New DataSet
-        DStoUse = DbUtil.GetDTS("Select IdLogAccess from LogAccess where " & whereCondition, DSNToUse)
+        Dim DStoUse As DataSet = DbUtil.GetDTS("Select IdLogAccess from LogAccess where " & whereCondition, DSNToUse)
         For c = 0 To DStoUse.Tables.Item(0).Rows.Count - 1
             [myClass] = New LogAccess
             [myClass] = [myClass].FindById(DStoUse.Tables.Item(0).Rows(c).Item(0), DSNToUse)
