@@ -249,12 +249,12 @@ Public Class Bi
 
     Private Sub ElaboraMessaggio(ByVal messaggio() As Byte)
         Select Case messaggio(0)
-            Case 5
-                If messaggio(1) = 1 Then
+            Case Declaration.BiCommandTypeCode.BipReady
+                If messaggio(1) = Declaration.BiResultOperation.ACK Then
                     VisualizzaCard(messaggio)
                 End If
-            Case 2
-                If messaggio(1) = 1 Then
+            Case Declaration.BiCommandTypeCode.ScriviCard
+                If messaggio(1) = Declaration.BiResultOperation.ACK Then
                     ' The write command goes out once with the count in its header. Each success
                     ' reply only decrements the counter here, and the reply at value 1 ends
                     ' programming. Example: starting at 3, the label shows 2, then 1, then the
@@ -273,50 +273,50 @@ Public Class Bi
                         Invoke(Sub() txtProgMultipla.Value = 1)
                         MessageBox.Show(cult.GetString("ProgrammingDone"), cult.GetString("Ok"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
-                ElseIf messaggio(1) = 129 Then
+                ElseIf messaggio(1) = Declaration.BiResultOperation.NACK Then
                     MessageBox.Show(cult.GetString("CardWritingError"), cult.GetString("Errore"), MessageBoxButtons.OK, MessageBoxIcon.Error)
-                ElseIf messaggio(1) = 130 Then
+                ElseIf messaggio(1) = Declaration.BiResultOperation.NACK_ProfiloCardNonCorretto Then
                     MessageBox.Show(cult.GetString("WrongCardProfile"), cult.GetString("Errore"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
 
-            Case 3
-                If messaggio(1) = 1 Then
+            Case Declaration.BiCommandTypeCode.CardLetta
+                If messaggio(1) = Declaration.BiResultOperation.ACK Then
                     VisualizzaCard(messaggio)
-                ElseIf messaggio(1) = 129 Then
+                ElseIf messaggio(1) = Declaration.BiResultOperation.NACK Then
                     MessageBox.Show(cult.GetString("CardReadingError"), cult.GetString("Errore"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
 
-            Case 4
+            Case Declaration.BiCommandTypeCode.AnnullaOperazione
                 ' Reply to InviaComandoAnnulla; status 1 closes the programming panel.
-                If messaggio(1) = 1 Then
+                If messaggio(1) = Declaration.BiResultOperation.ACK Then
                     InProgrammazione(False)
                     Invoke(Sub() txtProgMultipla.Value = 1)
                 End If
 
-            Case 8
-                If messaggio(1) = 1 Then
+            Case Declaration.BiCommandTypeCode.FWUpdatingIndirect
+                If messaggio(1) = Declaration.BiResultOperation.ACK Then
                     FwTransferFailed = False
                     FwInTransfer = False
-                ElseIf messaggio(1) = 129 Then
+                ElseIf messaggio(1) = Declaration.BiResultOperation.NACK Then
                     FwTransferFailed = True
                     FwInTransfer = False
                 End If
-            Case 9
-                If messaggio(1) = 187 Then
+            Case Declaration.BiCommandTypeCode.FwUpdating_runFromIndirect
+                If messaggio(1) = Declaration.BiResultOperation.SOS Then
                     ' Dividing the value in bytes 2–3 by 64 gives the packet count, which becomes
                     ' the bar maximum. The result is rounded to the nearest integer with ties to
                     ' even: 4096 gives 64, 100 gives 2, and 160 (2.5) gives 2.
                     RunFromIndirectPckCount = ConvertToInt(messaggio, 2, 2) / 64
                     InTrasmissioneRunFromIndirect(True, 0, RunFromIndirectPckCount)
-                ElseIf messaggio(1) = 129 Then
+                ElseIf messaggio(1) = Declaration.BiResultOperation.NACK Then
                     RunFromIndirectPckCount = 0
                     InTrasmissioneRunFromIndirect(False, 0, 0)
                     MessageBox.Show(cult.GetString("ErroreTrasferimentoFw"), cult.GetString("Errore"), MessageBoxButtons.OK, MessageBoxIcon.Error)
-                ElseIf messaggio(1) = 204 Then
+                ElseIf messaggio(1) = Declaration.BiResultOperation.PIP Then
                     ' Each 204 message advances the bar by one step; the packet number it carries
                     ' does not set the position.
                     InTrasmissioneRunFromIndirect(True, ConvertToInt(messaggio, 2, 2), RunFromIndirectPckCount)
-                ElseIf messaggio(1) = 170 Then
+                ElseIf messaggio(1) = Declaration.BiResultOperation.EOS Then
                     RunFromIndirectPckCount = 0
                     InTrasmissioneRunFromIndirect(False, 0, 0)
                     MessageBox.Show(cult.GetString("ProgrammingDone"), cult.GetString("Ok"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -762,7 +762,7 @@ Public Class Bi
     Private Sub VisualizzaCard(ByVal messaggio() As Byte)
         padre.CalledByCard = True
         ' Byte 0 = 5 is the system information reply, which is shown without the Gestore check.
-        If messaggio(0) = 5 Then
+        If messaggio(0) = Declaration.BiCommandTypeCode.BipReady Then
             VisualizzaSystemInformations(messaggio)
         Else
 
@@ -770,17 +770,17 @@ Public Class Bi
             ' writes it. A card for another Gestore is not shown.
             If MyBi.Gestore = BitConverter.ToUInt32(messaggio, 5) Then
                 Select Case messaggio(9)
-                    Case 5 : VisualizzaCardSetup(messaggio)
-                    Case 9
+                    Case Declaration.BiProfiliCard.Setup : VisualizzaCardSetup(messaggio)
+                    Case Declaration.BiProfiliCard.Reader
                         ' Reader logs arrive over several messages. Byte 10 = 187 starts a new
                         ' read and clears what was collected. Other values append their records,
                         ' including the 187 message's own records. 170 ends the read and shows
                         ' everything collected.
-                        If (messaggio(10) = 170) Then
+                        If (messaggio(10) = Declaration.BiResultOperation.EOS) Then
                             VisualizzaCardReader(DatiReaderLetti, messaggio)
 
                         Else
-                            If (messaggio(10) = 187) Then
+                            If (messaggio(10) = Declaration.BiResultOperation.SOS) Then
                                 DatiReaderLetti.Clear()
 
                             End If
@@ -792,15 +792,15 @@ Public Class Bi
                             Next
 
                         End If
-                    Case 1, 6 : VisualizzaCardPrepagata(messaggio)
-                    Case 2, 7 : VisualizzaCardPostpagata(messaggio)
-                    Case 3 : VisualizzaCardOperatore(messaggio)
-                    Case 4 : VisualizzaCardMonouso(messaggio)
-                    Case 8 : VisualizzaCardClone(messaggio)
+                    Case Declaration.BiProfiliCard.PrepagataConsumazioni, Declaration.BiProfiliCard.PrepagataValore : VisualizzaCardPrepagata(messaggio)
+                    Case Declaration.BiProfiliCard.PostpagataConsumazioni, Declaration.BiProfiliCard.PostpagataValore : VisualizzaCardPostpagata(messaggio)
+                    Case Declaration.BiProfiliCard.Operatore : VisualizzaCardOperatore(messaggio)
+                    Case Declaration.BiProfiliCard.Monouso : VisualizzaCardMonouso(messaggio)
+                    Case Declaration.BiProfiliCard.Clone : VisualizzaCardClone(messaggio)
                     Case Else
                 End Select
             Else
-                If messaggio(9) = 9 Then
+                If messaggio(9) = Declaration.BiProfiliCard.Reader Then
                     ' Only reader messages other than the closing 170 cancel the read and show the
                     ' error, so a read that has already ended does not raise a second message.
                     If messaggio(10) <> 170 Then
@@ -1144,14 +1144,14 @@ Public Class Bi
         ' card, and any other value does nothing.
         Select Case ActiveProfileCode
 
-            Case 5 : PreparaScritturaCardSetup()
-            Case 9 : PreparaScritturaCardReader()
-            Case 1, 6 : PreparaScritturaCardPrepagata()
-            Case 2, 7 : PreparaScritturaCardPostpagata()
-            Case 3 : PreparaScritturaCardOperatore()
-            Case 4 : PreparaScritturaCardMonouso()
-            Case 8 : PreparaScritturaCardClone()
-            Case 153 : PreparaFwUpload()
+            Case Declaration.BiProfiliCard.Setup : PreparaScritturaCardSetup()
+            Case Declaration.BiProfiliCard.Reader : PreparaScritturaCardReader()
+            Case Declaration.BiProfiliCard.PrepagataConsumazioni, Declaration.BiProfiliCard.PrepagataValore : PreparaScritturaCardPrepagata()
+            Case Declaration.BiProfiliCard.PostpagataConsumazioni, Declaration.BiProfiliCard.PostpagataValore : PreparaScritturaCardPostpagata()
+            Case Declaration.BiProfiliCard.Operatore : PreparaScritturaCardOperatore()
+            Case Declaration.BiProfiliCard.Monouso : PreparaScritturaCardMonouso()
+            Case Declaration.BiProfiliCard.Clone : PreparaScritturaCardClone()
+            Case Declaration.BiProfiliCard.FwUpdate : PreparaFwUpload()
 
         End Select
     End Sub

@@ -450,7 +450,7 @@ Partial Public Class Cydetro
         InizializzaProgressBar(0, b.Count)
 
         For i = 0 To b.Count - 1
-            CommandTosend = utility.ConvertToInt(CType(b(i), Byte()), 6, 2)
+            CommandTosend = utility.ConvertToInt(CType(b(i), Byte()), Declaration.PacketNumber_position, 2)
             SetProgressBar(i)
             log = ""
             For j = 0 To 31

@@ -80,15 +80,15 @@ Public Class Main
         dispositivo = New DispositiviGestiti
         dispositivo.Nome = "Widù"
         dispositivo.IDDevice = "Cydetro"
-        dispositivo.VID = "1971"
-        dispositivo.PID = "04"
+        dispositivo.VID = Cydetro_VID
+        dispositivo.PID = Cydetro_PID
         Dispositivi.Add(dispositivo)
         dispositivo = Nothing
         dispositivo = New DispositiviGestiti
         dispositivo.Nome = "Bi"
         dispositivo.IDDevice = "Bi"
-        dispositivo.VID = "1980"
-        dispositivo.PID = "01"
+        dispositivo.VID = Bi_VID
+        dispositivo.PID = Bi_PID
         Dispositivi.Add(dispositivo)
         dispositivo = New DispositiviGestiti
         dispositivo.Nome = "Js"

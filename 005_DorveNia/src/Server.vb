@@ -115,7 +115,7 @@ Public Class Server
             ' Only status 1 counts as success. Any other code shows the Title and Description sent
             ' by the server.
             Select Case DataResponse.StatuscodeLoggedUser
-                Case 1
+                Case StatusCodes.LoggedUser.AccessoConsentito
                     DirectCast(ActionFor, Js).imgUser.Image = My.Resources.user_fw
                     ' The company name is copied into UtenteLoggato before the response is stored,
                     ' so readers of UtenteJsLogged find it there.

@@ -164,14 +164,14 @@ Public Class KeyInfoResponse
         Case JsUSBEnum.SubCommandResponse.OperationOK
           Status = True
           Select Case Data(JsEnum.HeaderDataPositionIndex.DataStart + 4)
-            Case 0, 1
+            Case JsEnum.ECodiceProfilo.TAG_SENZA_LICENZA, JsEnum.ECodiceProfilo.TAG_VERGINE
               Key = New BaseTag
               Key.SerialeCard = GetUnsignedInt(Rowdata, JsEnum.HeaderDataPositionIndex.DataStart + 0, 4, False)
               Key.CodiceProfilo = Data(JsEnum.HeaderDataPositionIndex.DataStart + 4)
               CType(Key, BaseTag).Decimali = 0
               CType(Key, BaseTag).FlagChiave = 0
 
-            Case 3
+            Case JsEnum.ECodiceProfilo.UTENTE
               Key = New TagOperatore
               Key.SerialeCard = GetUnsignedInt(Rowdata, JsEnum.HeaderDataPositionIndex.DataStart + 0, 4, False)
               Key.CodiceProfilo = Data(JsEnum.HeaderDataPositionIndex.DataStart + 4)
@@ -196,7 +196,7 @@ Public Class KeyInfoResponse
         Case JsUSBEnum.SubCommandResponse.NoLicense
           Key = New BaseTag
           Key.SerialeCard = GetUnsignedInt(Rowdata, JsEnum.HeaderDataPositionIndex.DataStart + 0, 4, False)
-          Key.CodiceProfilo = 0
+          Key.CodiceProfilo = JsEnum.ECodiceProfilo.TAG_SENZA_LICENZA
           Status = False
           Errore = New ErrorBundle
           Errore.Code = SubCommand
