@@ -1052,7 +1052,7 @@ Public Class Bi
 
     Private Sub PreparaScritturaCardPrepagata()
         Dim WriteBlock(7) As Object
-        Dim ValoreSingolumalBattitura(3) As Byte, BattuteDisponibili(2) As Byte, ValoreDecimale As Integer
+        Dim ValoreSingolaBattitura(3) As Byte, BattuteDisponibili(2) As Byte, ValoreDecimale As Integer
         Dim card As Prepagata
         Dim myPrepagataControl As bi_prepagata
 
@@ -1066,16 +1066,16 @@ Public Class Bi
             ' card.CodiceProfilo must be 1 or 6. Any other value leaves WriteBlock(2) as Nothing,
             ' and ComponiComando then throws.
             If card.CodiceProfilo = 1 Then
-                ValoreSingolumalBattitura = BitConverter.GetBytes(card.Battute)
+                ValoreSingolaBattitura = BitConverter.GetBytes(card.Battute)
                 BattuteDisponibili = BitConverter.GetBytes(1)
                 ' For profile 1, bytes 16–17 are always 00 01 and bytes 18–20 carry Battute high
                 ' byte first, the offsets VisualizzaCardPrepagata reads.
-                WriteBlock(2) = New Byte() {BattuteDisponibili(1), BattuteDisponibili(0), ValoreSingolumalBattitura(2), ValoreSingolumalBattitura(1), ValoreSingolumalBattitura(0), 0, 0, 0}
+                WriteBlock(2) = New Byte() {BattuteDisponibili(1), BattuteDisponibili(0), ValoreSingolaBattitura(2), ValoreSingolaBattitura(1), ValoreSingolaBattitura(0), 0, 0, 0}
             ElseIf card.CodiceProfilo = 6 Then
                 ValoreDecimale = Integer.Parse(card.Valore.ToString.Replace(",", "").Trim)
-                ValoreSingolumalBattitura = BitConverter.GetBytes(ValoreDecimale)
+                ValoreSingolaBattitura = BitConverter.GetBytes(ValoreDecimale)
                 ' For profile 6 only bytes 18–20 are filled, with Valore.
-                WriteBlock(2) = New Byte() {0, 0, ValoreSingolumalBattitura(2), ValoreSingolumalBattitura(1), ValoreSingolumalBattitura(0), 0, 0, 0}
+                WriteBlock(2) = New Byte() {0, 0, ValoreSingolaBattitura(2), ValoreSingolaBattitura(1), ValoreSingolaBattitura(0), 0, 0, 0}
             End If
 
             WriteBlock(3) = New Byte() {0, 0, 0, 0, 0, 0, 0, 0}

@@ -446,18 +446,18 @@ Partial Public Class Cydetro
         If Not ((IsNothing(result.AsyncState)) Or ((TypeOf (result.AsyncState) Is Byte()) And (CType(result.AsyncState, Byte()).Length = 0))) Then
             Dim messaggio() As Byte = CType(result.AsyncState, Byte())
 
-            Dim EnergizerImage As Boolean
+            Dim RispostaValida As Boolean
             Dim ErrReason As Integer = 0
             Dim ErrCode As Integer = 0
 
-            EnergizerImage = False
+            RispostaValida = False
 
             ' Only frames whose byte 1 equals 1 are parsed. Any other frame, and any negative
             ' acknowledgement, sets AbortOperation.
             If messaggio(1) = 1 Then
-                EnergizerImage = ElaboraMessaggio(messaggio, ErrCode, ErrReason)
+                RispostaValida = ElaboraMessaggio(messaggio, ErrCode, ErrReason)
             End If
-            If EnergizerImage = False Then
+            If RispostaValida = False Then
                 AbortOperation = True
             Else
                 AbortOperation = False

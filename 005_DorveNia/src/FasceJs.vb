@@ -106,7 +106,7 @@ Public Class fascejs
     End Sub
 
     Private Sub txtNumeric_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txtNumeric.KeyUp
-        Dim maxValueString As Decimal = New Decimal(65500 / (10 ^ NDecimali))
+        Dim maxValue As Decimal = New Decimal(65500 / (10 ^ NDecimali))
         If txtNumeric.Text = "," Or txtNumeric.Text.Split(","c).Length > 2 Then
             txtNumeric.Text = "0"
             txtNumeric.SelectAll()
@@ -117,8 +117,8 @@ Public Class fascejs
             Exit Sub
         End If
 
-        If CDec(txtNumeric.Text) > maxValueString Then
-            txtNumeric.Text = maxValueString.ToString(DecimalFormat)
+        If CDec(txtNumeric.Text) > maxValue Then
+            txtNumeric.Text = maxValue.ToString(DecimalFormat)
             txtNumeric.SelectAll()
         End If
     End Sub

@@ -10,9 +10,9 @@ Partial Public Class Js
     Private Sub avviaProgrammazione()
         ' Commands are queued in a fixed order: device info, configuration, operator info, price
         ' list and end marker. The end marker is always enqueued last.
-        Dim cifra As JsUSBGetInfo = New JsUSBGetInfo(Gestore)
+        Dim comandoInfo As JsUSBGetInfo = New JsUSBGetInfo(Gestore)
         Dim lista As List(Of Byte()) = New List(Of Byte())
-        lista = cifra.GetComando
+        lista = comandoInfo.GetComando
 
         For Each b In lista
             CodaComandiUSB.Enqueue(b)
@@ -120,32 +120,32 @@ Partial Public Class Js
 
         Dim sDati As String = ""
 
-        Dim passaggio As UtilityJson.RenameAndIgnoreProperty = New UtilityJson.RenameAndIgnoreProperty
+        Dim resolver As UtilityJson.RenameAndIgnoreProperty = New UtilityJson.RenameAndIgnoreProperty
         Dim s As JsUsbDataPacket = New JsUsbDataPacket()
         Dim cmd As JsUsbDataCommand = New JsUsbDataCommand()
 
         ' Creation date and the transport fields of packets and commands are left out of the JSON,
         ' so only configuration data is sent.
-        passaggio.IgnoreProperty(MyJs.Configurazione.GetType(), "DataCreazione")
+        resolver.IgnoreProperty(MyJs.Configurazione.GetType(), "DataCreazione")
 
-        passaggio.IgnoreProperty(s.GetType(), "Code")
-        passaggio.IgnoreProperty(s.GetType(), "Index")
-        passaggio.IgnoreProperty(s.GetType(), "SubCommand")
-        passaggio.IgnoreProperty(s.GetType(), "TotalTransmission")
-        passaggio.IgnoreProperty(s.GetType(), "DataLen")
-        passaggio.IgnoreProperty(s.GetType(), "Checksum")
-        passaggio.IgnoreProperty(s.GetType(), "Data")
+        resolver.IgnoreProperty(s.GetType(), "Code")
+        resolver.IgnoreProperty(s.GetType(), "Index")
+        resolver.IgnoreProperty(s.GetType(), "SubCommand")
+        resolver.IgnoreProperty(s.GetType(), "TotalTransmission")
+        resolver.IgnoreProperty(s.GetType(), "DataLen")
+        resolver.IgnoreProperty(s.GetType(), "Checksum")
+        resolver.IgnoreProperty(s.GetType(), "Data")
 
-        passaggio.IgnoreProperty(cmd.GetType(), "needResponse")
-        passaggio.IgnoreProperty(cmd.GetType(), "Errore")
-        passaggio.IgnoreProperty(cmd.GetType(), "Status")
+        resolver.IgnoreProperty(cmd.GetType(), "needResponse")
+        resolver.IgnoreProperty(cmd.GetType(), "Errore")
+        resolver.IgnoreProperty(cmd.GetType(), "Status")
 
-        Dim reolver As JsonSerializerSettings = New JsonSerializerSettings()
+        Dim settings As JsonSerializerSettings = New JsonSerializerSettings()
 
-        reolver.ContractResolver = passaggio
-        reolver.DateFormatHandling = Json.DateFormatHandling.IsoDateFormat
+        settings.ContractResolver = resolver
+        settings.DateFormatHandling = Json.DateFormatHandling.IsoDateFormat
 
-        sDati = Newtonsoft.Json.JsonConvert.SerializeObject(scr, reolver)
+        sDati = Newtonsoft.Json.JsonConvert.SerializeObject(scr, settings)
 
         ' Tiny payloads are not sent. For example, "null" is 4 characters and "{}" is 2, both at
         ' or under the 10-character limit.

@@ -14,7 +14,7 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
     ''' </summary>
     Private Sub cmdOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOpen.Click
 
-        Dim TestoPasswrd As String
+        Dim TestoJson As String
         Dim fd As OpenFileDialog = New OpenFileDialog()
 
         fd.Filter = "Js configuration file|*.jsc"
@@ -23,15 +23,15 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
 
         If (fd.ShowDialog() = DialogResult.OK) Then
 
-            TestoPasswrd = System.IO.File.ReadAllText(fd.FileName)
+            TestoJson = System.IO.File.ReadAllText(fd.FileName)
             'Selezionato un file da disco
             FileNameopened = fd.FileName
             lblFileName.Text = FileNameopened
 
-            TestoPasswrd = System.IO.File.ReadAllText(FileNameopened)
+            TestoJson = System.IO.File.ReadAllText(FileNameopened)
             ' The whole device is replaced by the file contents, and nothing from the previous
             ' device is kept.
-            MyJs = Newtonsoft.Json.JsonConvert.DeserializeObject(Of JsDevice)(TestoPasswrd)
+            MyJs = Newtonsoft.Json.JsonConvert.DeserializeObject(Of JsDevice)(TestoJson)
             CaricaDati(MyJs)
         End If
     End Sub
@@ -52,7 +52,7 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
 
     Private Sub cmdSaveas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveas.Click
 
-        Dim TestoPasswrd As String = ""
+        Dim TestoJson As String = ""
 
         'recupera la configurazione da visualizzare
         Dim cfg As SVJsConfiguration
@@ -101,7 +101,7 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
         settings.DateFormatHandling = Newtonsoft.Json.DateFormatHandling.IsoDateFormat
 
         If Not IsNothing(MyJs) Then
-            TestoPasswrd = Newtonsoft.Json.JsonConvert.SerializeObject(MyJs, settings)
+            TestoJson = Newtonsoft.Json.JsonConvert.SerializeObject(MyJs, settings)
 
             ' The save dialog appears whether or not a file is already open.
                 Dim fd As SaveFileDialog = New SaveFileDialog
@@ -114,7 +114,7 @@ Partial Public Class Js : Inherits System.Windows.Forms.UserControl
                     Dim writer As System.IO.StreamWriter
                     ' False overwrites an existing file instead of appending to it.
                     writer = My.Computer.FileSystem.OpenTextFileWriter(fd.FileName, False)
-                    writer.WriteLine(TestoPasswrd)
+                    writer.WriteLine(TestoJson)
                     writer.Close()
 
                     FileNameopened = fd.FileName
