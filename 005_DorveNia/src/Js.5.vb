@@ -220,12 +220,9 @@ Partial Public Class Js
                                         '=========================================================================================================================
                                         If Not IsNothing(UtenteJsLogged) AndAlso Not IsNothing(UtenteJsLogged.UtenteLoggato) Then
                                             Dim req As New SaveConfigRequest
-                                            Dim js As New JsDevice
-                                            ' Whether js and MyJs then share one object depends on
-                                            ' JsDevice, which is not shown, so check this before
-                                            ' relying on MyJs keeping all its price bands after
-                                            ' the next line.
-                                            js = MyJs
+                                            ' js is MyJs itself, so the next line also trims the
+                                            ' price bands of MyJs.
+                                            Dim js As JsDevice = MyJs
                                             js.ListaPrezzi = MyJs.ListaPrezzi.PrelevaPrimeFasce(MyJs.ListaPrezzi.NFasce)
                                             req.Device = js
                                             req.user = UtenteJsLogged.UtenteLoggato.Guid.ToString
