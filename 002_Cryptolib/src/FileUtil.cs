@@ -47,11 +47,11 @@ namespace Cryptolib
             {
                 string sLine = sr.ReadLine();
             }
-            StreamWriter sw = new StreamWriter(sOutputFilename);
+            FileStream fsWrite = new FileStream(sOutputFilename, FileMode.Create, FileAccess.Write);
             ms.Position = 0;
-            sw.Write(new StreamReader(ms).ReadToEnd());
-            sw.Flush();
-            sw.Close();
+            ms.CopyTo(fsWrite);
+            fsWrite.Flush();
+            fsWrite.Close();
         }
 
         public static byte[] DecryptToByte(byte[] ByteArrayInput, string Chiave)

@@ -26,6 +26,11 @@ public class CryptolibTests
         Assert.Equal(File.ReadAllText(input), File.ReadAllText(dec));
         Assert.Equal("MODELLO-1.2", File.ReadLines(dec).Last()); // the program reads the tag as the last line
         Assert.Equal(File.ReadAllBytes(input), FileUtil.DecryptToByte(File.ReadAllBytes(enc), Chiave));
+        string binario = Temp(); // a file that is not text comes back byte for byte
+        File.WriteAllBytes(binario, new byte[] { 0xFF, 0x00, 0x80, 0xC3, 0x28, 0x0D });
+        FileUtil.EncryptFile(binario, enc, Chiave);
+        FileUtil.DecryptFile(enc, dec, Chiave);
+        Assert.Equal(File.ReadAllBytes(binario), File.ReadAllBytes(dec));
     }
 
     [Fact]
