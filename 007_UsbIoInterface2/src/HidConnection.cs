@@ -72,6 +72,7 @@ namespace UsbIoInterface2
             }
             catch (Exception ex)
             {
+                HidDevice = null; // nothing was opened, so the next connect tries again
                 if (connectionFailed != null) connectionFailed(new asyncResult ( "Errore in Enumerazione Dispositivi : " + ex.ToString(),true, VID, PID));
                 return;
             }

@@ -75,6 +75,7 @@ namespace UsbIoInterface2
             }
             catch (Exception ex)
             {
+                HidDevice = null; // nothing was opened, so the next connect tries again
                 if (connectionFailed != null) connectionFailed(new asyncResult ( "Errore in Enumerazione Dispositivi : " + ex.ToString(),true, VID, PID));
                 return;
             }
@@ -221,11 +222,19 @@ namespace UsbIoInterface2
                 byte[] pay = new byte[messaggio.Length - 1];
                 Array.Copy(messaggio, 1, pay, 0, messaggio.Length - 1);
                 if (unsolicitedMessageCallback != null) unsolicitedMessageCallback(new asyncResult(pay, true, HidDevice.Attributes.VendorId, HidDevice.Attributes.ProductId));
-                // The re-arm sits inside the try block, so an exception from the callback stops
-                // further reads.
-                HidDevice.ReadReport(deviceDataReceived_Elapsed);
             }
             catch (Exception exx) { }
+
+            // Re-armed after the try block, so a failed report or an exception from the callback
+            // does not end the read loop. No further read is queued once the device is gone.
+            if (HidDevice != null)
+            {
+                try
+                {
+                    HidDevice.ReadReport(deviceDataReceived_Elapsed);
+                }
+                catch (Exception exx) { }
+            }
                           
      
         }

@@ -27,6 +27,9 @@ namespace UsbIoInterface2.Tests
             public readonly BlockingCollection<byte[]> Inbox = new BlockingCollection<byte[]>();
             volatile bool sent, early;
             public void Received(IAsyncResult r) { if (!sent) early = true; Inbox.Add((byte[])r.AsyncState); }
+            bool failedOnce;
+            /// <summary>As Received, but the handler fails on the first report, as a program's handler may.</summary>
+            public void ReceivedFailingOnce(IAsyncResult r) { if (!failedOnce) { failedOnce = true; throw new InvalidOperationException(); } Received(r); }
             public void Post(Action<byte[], AsyncCallback, AsyncCallback> send, byte[] cmd) { sent = false; send(cmd, r => sent = true, null); Assert.True(sent); }
             public byte[] Send(Action<byte[], AsyncCallback, AsyncCallback> send, byte[] cmd) { Post(send, cmd); return Next(); }
             public byte[] Next() { Assert.True(Inbox.TryTake(out var m, 3000), "no reply"); Assert.False(early, "reply before sendCommand returned"); return m; }
@@ -106,9 +109,10 @@ namespace UsbIoInterface2.Tests
             Control("plug bip");
             var p = new Probe();
             var c = new HidConnection64();
-            c.connect(0x1980, 0x01, null, null, p.Received, null);
+            c.connect(0x1980, 0x01, null, null, p.ReceivedFailingOnce, null);
             var info = new byte[64];
             info[0] = 5;
+            p.Post(c.sendCommand, info); // its reply fails in the handler; the replies after it still come
             Assert.Equal(new byte[] { 5, 1 }, p.Send(c.sendCommand, info).Take(2));
             var w = new byte[64];
             w[0] = 2; w[2] = 1; w[3] = 0x10; w[4] = 0x11; BitConverter.GetBytes(4321).CopyTo(w, 5); w[9] = 3; w[17] = 10; w[20] = 7;
@@ -128,7 +132,8 @@ namespace UsbIoInterface2.Tests
             Control("plug js 555");
             var p = new Probe();
             var c = new JsHidConnection64();
-            c.connect(0x1981, 0x01, null, null, p.Received, null);
+            c.connect(0x1981, 0x01, null, null, p.ReceivedFailingOnce, null);
+            p.Post(c.sendCommand, Js(60, 85, Code(555))); // its reply fails in the handler; the replies after it still come
             var cfg = new byte[46];
             Code(555).CopyTo(cfg, 0); cfg[8] = 0x5F; Encoding.ASCII.GetBytes("PROVA   ").CopyTo(cfg, 12);
             cfg[22] = 3; cfg[28] = 5; cfg[39] = 7; cfg[44] = 30; cfg[45] = 15;
