@@ -9,7 +9,8 @@ Partial Public Class Cydetro
     ''' <summary>
     ''' This is called from the thread that EseguiComandoUSB starts. When it is off the UI thread,
     ''' it calls itself again through Invoke, so the whole exchange, blocking waits included, runs
-    ''' on the UI thread. Any exception from that run is discarded here.
+    ''' on the UI thread. An exception from that run ends it as a failed reply does, unless the panel
+    ''' is already gone.
     ''' </summary>
     Private Sub EseguiComando(ByVal caller As Object, ByVal operazione As Operation, ByVal Show As Boolean, ByVal IsRequestSerial As Boolean, ByVal packetNumber As Integer, ByVal comando() As Byte, ByVal Vecchio As Integer, ByVal Nuovo As Integer, ByVal VersioneUpload As String)
         Dim EsitoOK As Boolean = True
@@ -17,6 +18,7 @@ Partial Public Class Cydetro
             Try
                 Me.Invoke(New EseguiComandoDelegate(AddressOf EseguiComando), caller, operazione, Show, IsRequestSerial, packetNumber, comando, Vecchio, Nuovo, VersioneUpload)
             Catch ex As Exception
+                If Not IsDisposed Then Errore()
             End Try
         Else
             ' With no device, or a disconnected one, the call does nothing and shows no message.
@@ -441,9 +443,8 @@ Partial Public Class Cydetro
         Return val
     End Function
     Private Sub unsolicitedMessageReceived(ByVal result As IAsyncResult)
-        ' Or and And evaluate both sides, so this test completes only when AsyncState is a Byte()
-        ' that is not Nothing. An empty array is ignored and leaves WaitingResponse unchanged.
-        If Not ((IsNothing(result.AsyncState)) Or ((TypeOf (result.AsyncState) Is Byte()) And (CType(result.AsyncState, Byte()).Length = 0))) Then
+        ' A Nothing AsyncState or an empty array is ignored and leaves WaitingResponse unchanged.
+        If Not ((IsNothing(result.AsyncState)) OrElse ((TypeOf (result.AsyncState) Is Byte()) AndAlso (CType(result.AsyncState, Byte()).Length = 0))) Then
             Dim messaggio() As Byte = CType(result.AsyncState, Byte())
 
             Dim RispostaValida As Boolean

@@ -374,6 +374,9 @@ Public Class CydetroTests
                 ricevi(r)
                 Assert.True(Cydetro.AbortOperation)
                 Assert.Equal(42, CInt(Cydetro.Risposta(11)))
+                ' A callback without a payload is ignored.
+                GetType(Cydetro).GetMethod("unsolicitedMessageReceived", Privato).Invoke(cy, {New UsbIoInterface2.HidConnection.asyncResult(Nothing, True, 0, 0)})
+                Assert.True(Cydetro.AbortOperation)
             End Sub)
     End Sub
 
