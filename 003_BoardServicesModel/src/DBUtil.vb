@@ -253,6 +253,7 @@ Public Class DBUtil
         ' statement ends in "WHERE ", GetDTS throws, and the function returns 0.
         Dim sql As String
         Dim Ris As DataSet
+        Dim Esito As Long = 1
 
         ' Costruisco Sql
         sql = "SELECT * from " & TableName
@@ -268,7 +269,7 @@ Public Class DBUtil
             Ris = GetDTS(sql, ParametriWhere, IIf(DSNToBind <> "", DSNToBind, DSNToUse))
             ' If any row matches, the update touches every row matching the where columns.
             If Ris.Tables(0).Rows.Count > 0 Then
-                UpdateInDB(TableName, Parametri, ParametriWhere, IIf(DSNToBind <> "", DSNToBind, DSNToUse))
+                Esito = UpdateInDB(TableName, Parametri, ParametriWhere, IIf(DSNToBind <> "", DSNToBind, DSNToUse))
             Else
                 If AggiungiParametriWhereInInsert Then
                     For x = 1 To ParametriWhere.Count
@@ -282,9 +283,10 @@ Public Class DBUtil
 
             Ris.Dispose()
             Ris = Nothing
-            ' 1 only means no exception was raised. The Long results of UpdateInDB and InsertInDB
-            ' are not examined, and both report most failures as 0 rather than throwing.
-            Return 1 ''the update is executed correctly
+            ' UpdateInDB reports most failures as 0 rather than throwing, so its result is returned.
+            ' The result of InsertInDB is not examined: it is the new identity, and its 0 also
+            ' stands for a table without an identity column.
+            Return Esito ''1 when the update or the insert is executed correctly
         Catch ex As Exception
             Return 0
         End Try
