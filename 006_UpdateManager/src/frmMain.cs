@@ -534,11 +534,8 @@ namespace UpdateManager
             catch (Exception ex)
             {
                 logga(LoggerTipo.Error, "Errore in EstraiUpdate " + faseDiUpdate + " " + ex.Message, ex);
+                statoAttuale = StatoAttuale.Niente; // nothing to install: the next step checks again, as after a failed download
                 SendFailed(ex.Message, "ErroreEstrazioneFileCompresso", Updater.UpdateFasi.IniziaDecompressione);
-            }
-            finally
-            {
-                statoAttuale = StatoAttuale.FineDecomprimendo;
             }
         }
 
